@@ -1,0 +1,3 @@
+Public Class fLoading
+
+End Class

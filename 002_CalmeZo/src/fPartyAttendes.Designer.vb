@@ -1,0 +1,108 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class fPartyAttendes
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Dim DataGridViewCellStyle2 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
+        Me.lblMax1 = New System.Windows.Forms.Label()
+        Me.txtDays = New System.Windows.Forms.TextBox()
+        Me.Grid = New System.Windows.Forms.DataGridView()
+        Me.uba1 = New CalmeZo.UBtnArray()
+        CType(Me.Grid, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        '
+        'lblMax1
+        '
+        Me.lblMax1.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.lblMax1.BackColor = System.Drawing.Color.Gold
+        Me.lblMax1.Font = New System.Drawing.Font("Verdana", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblMax1.ForeColor = System.Drawing.Color.Black
+        Me.lblMax1.Location = New System.Drawing.Point(971, 20)
+        Me.lblMax1.Name = "lblMax1"
+        Me.lblMax1.Size = New System.Drawing.Size(103, 25)
+        Me.lblMax1.TabIndex = 136
+        Me.lblMax1.Text = "Filter Days"
+        Me.lblMax1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'txtDays
+        '
+        Me.txtDays.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.txtDays.Font = New System.Drawing.Font("Verdana", 11.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txtDays.Location = New System.Drawing.Point(1081, 19)
+        Me.txtDays.Name = "txtDays"
+        Me.txtDays.Size = New System.Drawing.Size(76, 26)
+        Me.txtDays.TabIndex = 137
+        Me.txtDays.Tag = ""
+        '
+        'Grid
+        '
+        Me.Grid.AllowUserToAddRows = False
+        Me.Grid.AllowUserToDeleteRows = False
+        Me.Grid.AllowUserToResizeRows = False
+        DataGridViewCellStyle2.Font = New System.Drawing.Font("Calibri", 11.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Grid.AlternatingRowsDefaultCellStyle = DataGridViewCellStyle2
+        Me.Grid.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+            Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Grid.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
+        Me.Grid.EditMode = System.Windows.Forms.DataGridViewEditMode.EditProgrammatically
+        Me.Grid.Location = New System.Drawing.Point(10, 57)
+        Me.Grid.Name = "Grid"
+        Me.Grid.RowHeadersVisible = False
+        Me.Grid.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.CellSelect
+        Me.Grid.Size = New System.Drawing.Size(1165, 562)
+        Me.Grid.TabIndex = 140
+        '
+        'uba1
+        '
+        Me.uba1.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.uba1.BackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(20, Byte), Integer), CType(CType(40, Byte), Integer))
+        Me.uba1.Location = New System.Drawing.Point(10, 10)
+        Me.uba1.Name = "uba1"
+        Me.uba1.Size = New System.Drawing.Size(1169, 42)
+        Me.uba1.TabIndex = 88900
+        '
+        'fPartyAttendes
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.BackColor = System.Drawing.Color.White
+        Me.ClientSize = New System.Drawing.Size(1181, 627)
+        Me.Controls.Add(Me.Grid)
+        Me.Controls.Add(Me.txtDays)
+        Me.Controls.Add(Me.lblMax1)
+        Me.Controls.Add(Me.uba1)
+        Me.KeyPreview = True
+        Me.Name = "fPartyAttendes"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual
+        Me.Text = "PartyAttendes Report"
+        CType(Me.Grid, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+    Friend WithEvents lblMax1 As System.Windows.Forms.Label
+    Friend WithEvents txtDays As System.Windows.Forms.TextBox
+    Friend WithEvents Grid As System.Windows.Forms.DataGridView
+    Friend WithEvents uba1 As UBtnArray
+End Class
