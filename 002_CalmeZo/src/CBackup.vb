@@ -80,7 +80,7 @@ Public Class CBackup
 
         Application.DoEvents()
         ' Waits for gbak to exit before checking for the file.
-        Shell("gbak -B """ & sDBfile & """ """ & sRealBakFileName & """ -user sysdba -password PLACEHOLDER_PASSWORD", AppWinStyle.Hide, True)
+        Shell("gbak -B """ & sDBfile.Replace("\", "/") & """ """ & sRealBakFileName.Replace("\", "/") & """ -user sysdba -password PLACEHOLDER_PASSWORD", AppWinStyle.Hide, True)
         Application.DoEvents()
         If My.Computer.FileSystem.FileExists(sRealBakFileName) Then
             Dim objEn As New CEncrypt

@@ -222,16 +222,16 @@ Public Class CCheckLimit
         ' With OneDayLimit, results from every match on the same date count. This needs
         ' MatchTrans.
         If Cfg("OneDayLimit") = "1" And MatchTrans IsNot Nothing Then
-            Qry = "Select Sum(ResultAmt) as Amt from MatchTrans a Inner Join MatchMain b on a.MatchID=b.MatchID where PartyID=" & PartyID & " and b.MatchDate=" & FmtFbDate(MatchTrans.MatchDate) & " union " _
-            & "Select Sum(ResultAmt) from SessionTrans a Inner Join MatchMain b on a.MatchID=b.MatchID where PartyID=" & PartyID & " and b.MatchDate=" & FmtFbDate(MatchTrans.MatchDate) & " union " _
-            & "Select Sum(ResultAmt) from PlayerTrans a Inner Join MatchMain b on a.MatchID=b.MatchID where PartyID=" & PartyID & " and b.MatchDate=" & FmtFbDate(MatchTrans.MatchDate) & " union " _
-            & "Select Sum(ResultAmt) from MeterTrans a Inner Join MatchMain b on a.MatchID=b.MatchID where PartyID=" & PartyID & " and b.MatchDate=" & FmtFbDate(MatchTrans.MatchDate) & " union " _
+            Qry = "Select Sum(ResultAmt) as Amt from MatchTrans a Inner Join MatchMain b on a.MatchID=b.MatchID where PartyID=" & PartyID & " and b.MatchDate=" & FmtFbDate(MatchTrans.MatchDate) & " union all " _
+            & "Select Sum(ResultAmt) from SessionTrans a Inner Join MatchMain b on a.MatchID=b.MatchID where PartyID=" & PartyID & " and b.MatchDate=" & FmtFbDate(MatchTrans.MatchDate) & " union all " _
+            & "Select Sum(ResultAmt) from PlayerTrans a Inner Join MatchMain b on a.MatchID=b.MatchID where PartyID=" & PartyID & " and b.MatchDate=" & FmtFbDate(MatchTrans.MatchDate) & " union all " _
+            & "Select Sum(ResultAmt) from MeterTrans a Inner Join MatchMain b on a.MatchID=b.MatchID where PartyID=" & PartyID & " and b.MatchDate=" & FmtFbDate(MatchTrans.MatchDate) & " union all " _
             & "Select Sum(ResultAmt) from KhaddaTrans a Inner Join MatchMain b on a.MatchID=b.MatchID where PartyID=" & PartyID & " and b.MatchDate=" & FmtFbDate(MatchTrans.MatchDate)
         Else
-            Qry = "Select Sum(ResultAmt) as Amt from MatchTrans where PartyID=" & PartyID & " and MatchID=" & MatchID & " union " _
-            & "Select Sum(ResultAmt) from SessionTrans where PartyID=" & PartyID & " and MatchID=" & MatchID & " union " _
-            & "Select Sum(ResultAmt) from PlayerTrans where PartyID=" & PartyID & " and MatchID=" & MatchID & " union " _
-            & "Select Sum(ResultAmt) from MeterTrans where PartyID=" & PartyID & " and MatchID=" & MatchID & " union " _
+            Qry = "Select Sum(ResultAmt) as Amt from MatchTrans where PartyID=" & PartyID & " and MatchID=" & MatchID & " union all " _
+            & "Select Sum(ResultAmt) from SessionTrans where PartyID=" & PartyID & " and MatchID=" & MatchID & " union all " _
+            & "Select Sum(ResultAmt) from PlayerTrans where PartyID=" & PartyID & " and MatchID=" & MatchID & " union all " _
+            & "Select Sum(ResultAmt) from MeterTrans where PartyID=" & PartyID & " and MatchID=" & MatchID & " union all " _
             & "Select Sum(ResultAmt) from KhaddaTrans where PartyID=" & PartyID & " and MatchID=" & MatchID
         End If
         ' The outer Sum totals the per-table sums.

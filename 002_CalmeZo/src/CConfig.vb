@@ -1,6 +1,6 @@
 Public Class CConfig
     Private m_Items As New Dictionary(Of String, String)
-    Default Public Property Value(ByVal sName As String) As String
+    Default Public Property Item(ByVal sName As String) As String
         Get
             If Not m_Items.ContainsKey(sName) Then
                 Dim oItem As String = GetQryResult(Conn, "SELECT CVALUE FROM CONFIG WHERE CNAME='" & Replace(sName, "'", "''") & "'", Nothing)

@@ -460,10 +460,10 @@ Public Class CParty
         If Not (dRow.Item("Limit") > 0) Then Return True 'No need to check as 0 limit means unlimited
         Dim dbAmt, BAmt As Decimal
         Dim Qry As String = "Select Sum(ResultAmt) as Amt from MatchTrans where PartyID=" & m_PartyID & " and MatchID=" & MatchID & _
-            " union Select Sum(ResultAmt) from SessionTrans where PartyID=" & m_PartyID & " and MatchID=" & MatchID & _
-            " union Select Sum(ResultAmt) from PlayerTrans where PartyID=" & m_PartyID & " and MatchID=" & MatchID & _
-            " union Select Sum(ResultAmt) from MeterTrans where PartyID=" & m_PartyID & " and MatchID=" & MatchID & _
-            " union Select Sum(ResultAmt) from KhaddaTrans where PartyID=" & m_PartyID & " and MatchID=" & MatchID
+            " union all Select Sum(ResultAmt) from SessionTrans where PartyID=" & m_PartyID & " and MatchID=" & MatchID & _
+            " union all Select Sum(ResultAmt) from PlayerTrans where PartyID=" & m_PartyID & " and MatchID=" & MatchID & _
+            " union all Select Sum(ResultAmt) from MeterTrans where PartyID=" & m_PartyID & " and MatchID=" & MatchID & _
+            " union all Select Sum(ResultAmt) from KhaddaTrans where PartyID=" & m_PartyID & " and MatchID=" & MatchID
         ' The outer Sum adds the per-table totals from the five transaction tables into one net
         ' result for this party on this match.
         Qry = "Select Sum(Amt) from (" & Qry & ")"

@@ -1,6 +1,12 @@
 Imports FirebirdSql.Data.FirebirdClient
 
 Public Class CMaster2
+    ''' <summary>
+    ''' fCompMaster passes Flag to Init as its fSearch.SearchTypes value.
+    ''' </summary>
+    Public Enum DelModes
+        Flag = 3
+    End Enum
     Public Event NewClick()
     Public Event ModifyClick()
     Public Event ClearValues()

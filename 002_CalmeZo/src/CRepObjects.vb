@@ -6,6 +6,10 @@ Public Class CRepBand
     Public Property Objects As New CRepObjects
 End Class
 Public Class CRepObject
+    Public Enum repObjectType
+        Text = 1
+        Line = 2
+    End Enum
     ''' <summary>
     ''' AddText stores 1 and AddLine stores 2; an object built directly keeps 1.
     ''' </summary>

@@ -99,7 +99,7 @@ Public Class CSearchGrid
     Public Sub FillFromQry(ByVal sQry As String)
         m_DataTable1 = New DataTable
         m_DataTable2 = New DataTable
-        mProc2.FillTable(mMain.Conn, sQry, m_DataTable1, vbNullString)
+        mProc2.FillTable(mMain.Conn, sQry, m_DataTable1, Nothing)
         For Each C As DataColumn In m_DataTable1.Columns
             ' The filter table gets the same columns in the same order, so filtered rows can be
             ' copied column by column.

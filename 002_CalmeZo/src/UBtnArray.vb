@@ -160,7 +160,7 @@ Public Class UBtnArray
     ''' <summary>
     ''' Index is 1-based, in the order the buttons were added.
     ''' </summary>
-    Default Public ReadOnly Property Btn(ByVal Index As Int32) As Button
+    Default Public ReadOnly Property Item(ByVal Index As Int32) As Button
         Get
             Return Btns.Item(Index)
         End Get
@@ -169,7 +169,7 @@ Public Class UBtnArray
     ''' <summary>
     ''' Key is given without the "btn" prefix, as passed to AddButton.
     ''' </summary>
-    Default Public ReadOnly Property Btn(ByVal Key As String) As Button
+    Default Public ReadOnly Property Item(ByVal Key As String) As Button
         Get
             Return Btns.Item("btn" & Key)
         End Get

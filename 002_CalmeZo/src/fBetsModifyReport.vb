@@ -199,8 +199,8 @@ Public Class fBetsModifyReport
         Dim e = New CExport() With {.Title = "Session Details " & lblMatchName.Text}
         ' The time uses a 12-hour clock with AM/PM.
         e.Title2 = "Date: " & Now.ToString("dd/MM/yyyy hh:mm:ss tt")
-        e.Export(Grid)
         e.Subject = e.Title
+        e.Export(Grid)
     End Sub
 
     Private Sub uba1_Click(ByVal sender As Object, ByVal e As UBAClickEventArgs) Handles uba1.Click

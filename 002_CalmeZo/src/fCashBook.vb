@@ -228,9 +228,9 @@ Public Class fCashBook
         Dim o As New CExport
         o.Title = "Cash Book"
         o.Title1 = "Date: " + Now.ToString("dd/MM/yyyy hh:mm:ss tt")
-        o.Export(Grid)
         o.Subject = o.Title
         o.Msg = lblTotalName.Text + " (" + lblTotal.Text + ")"
+        o.Export(Grid)
     End Sub
 
     Private Sub uba1_Click(ByVal sender As Object, ByVal e As CalmeZo.UBAClickEventArgs) Handles uba1.Click

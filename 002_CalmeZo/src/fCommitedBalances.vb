@@ -238,8 +238,8 @@ Public Class fCommitedBalances
         Exp.Title = "Commited Balances"
         ' This stamps the export time, not the report period.
         Exp.Title2 = "Date: " & Now.ToString("dd/MM/yyyy hh:mm:ss tt")
-        Exp.Export(Grid)
         Exp.Subject = Exp.Title
+        Exp.Export(Grid)
     End Sub
 
     Private Sub uba1_Click(ByVal sender As Object, ByVal e As CalmeZo.UBAClickEventArgs) Handles uba1.Click

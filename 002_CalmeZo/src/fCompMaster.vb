@@ -120,8 +120,8 @@ Public Class fCompMaster
         End If
 
         ' Allowed code characters keep this a valid file name, e.g. code ACME_01 gives
-        ' "DBC-ACME_01.FDB".
-        Dim nDbFilename As String = "DBC-" & nCCode & ".FDB"
+        ' "DBC-ACME_01.fdb", the name that mMain and CBackup open.
+        Dim nDbFilename As String = "DBC-" & nCCode & ".fdb"
         Dim nNewFN As String = DBPath & "\" & nDbFilename
 
         ' An existing file is never overwritten. If the user continues, the company is saved

@@ -180,7 +180,7 @@ Public Class fCupPSummary
             mProc2.FillTable(mMain.Conn, _
                 "Select a.PartyID,a.TeamID,p.Party,t.TeamName,Sum(ResultAmt),Sum(CommAmt),Sum(Amount) from " & _
                 "((CupTrans a Inner Join PartyMaster p on a.PartyID=p.PartyID) " & _
-                "Inner Join CupDeclare d on a.TeamID=d.TeamID) " & _
+                "Inner Join CupDeclare d on a.CupID=d.CupID And a.TeamID=d.TeamID) " & _
                 "Inner Join TeamMaster t on a.TeamID=t.TeamID " & _
                 "where a.CupID=" & CupID & _
                 " group by a.TeamID,t.TeamName,a.PartyID,p.Party order by t.Teamname,a.TeamID,p.Party", _

@@ -149,6 +149,7 @@ Public Class fDayBook
             .Cells(GCol.Credit).Value = mMain.FmtAmt(CrTotal)
         End With
 
+        Total = CrTotal - DrTotal
         lblTotal.Text = mMain.FmtBal(Total)
         lblTotalName.BackColor = mMain.GetAmtColor(Total)
 
@@ -216,10 +217,10 @@ Public Class fDayBook
         Dim ex As CExport = New CExport
         ex.Title = "Cash Book"
         ex.Title1 = "Date: " & Now.ToString("dd/MM/yyyy hh:mm:ss tt")
-        ex.Export(Grid)
 
         ex.Subject = ex.Title
         ex.Msg = lblTotalName.Text & " (" & lblTotal.Text & ")"
+        ex.Export(Grid)
     End Sub
 
     Private Sub uba1_Click(sender As Object, e As UBAClickEventArgs) Handles uba1.Click

@@ -90,6 +90,6 @@ Public Class fDisclaimer
     End Sub
 
     Private Sub lblRegister_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblRegister.Click
-
+        fRegister.ShowDialog()
     End Sub
 End Class

@@ -219,7 +219,7 @@ Public Class fKhaddaSummary
                 Dim sSql, sPtParty As String, iPtParty As Integer
                 sSql = "Select " & sPtPartyFld & " as PtPartyID,p.Party," & sQty & " as Amt," & _
                                         "Max(" & sPtPerFld & ") as Patti_Per " & _
-                                        "From ((MeterTrans a Inner Join MeterMain pm on a.MatchID=pm.MatchID And a.TeamID=pm.TeamID) " & _
+                                        "From ((KhaddaTrans a Inner Join KhaddaMain pm on a.MatchID=pm.MatchID And a.TeamID=pm.TeamID) " & _
                                         "Inner Join MatchPPt mp on a.MatchID=mp.MatchID And a.PartyID=mp.PartyID) " & _
                                         "Inner Join PartyMaster p on " & sPtPartyFld & "=p.PartyID " & _
                                         "Where " & sCnd & " and " & sPtPartyFld & "<>0 and " & sPtPerFld & "<>0 " & _
@@ -321,8 +321,8 @@ Public Class fKhaddaSummary
         Dim ex As New CExport
         ex.Title = "Party Khadda Bets"
         ex.Title2 = "Date: " & Now.ToString("dd/MM/yyyy hh:mm:ss tt")
-        ex.Export(Grid)
         ex.Subject = ex.Title
+        ex.Export(Grid)
     End Sub
 
     Private Sub PrintGrid(ByVal Preview As Boolean)

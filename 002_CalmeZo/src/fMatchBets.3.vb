@@ -42,8 +42,8 @@ Partial Public Class fMatchBets
             lblTeam1.Text = FmtAmt(0)
             lblTeam2.Text = FmtAmt(0)
             cmbTeam.Items.Clear()
-            cmbTeam.Items.Add(New ComboItem(dr("T1"), dr("Team1")))
-            cmbTeam.Items.Add(New ComboItem(dr("T2"), dr("Team2")))
+            cmbTeam.Items.Add(New ComboItem(dr("T1"), CInt(dr("Team1"))))
+            cmbTeam.Items.Add(New ComboItem(dr("T2"), CInt(dr("Team2"))))
 
             cmbBookNo.Items.Clear()
             FillListControl(Conn, "Select DISTINCT A.BOOKNO FROM MATCHTRANS A WHERE A.BOOKNO>0 And A.MATCHID=" & m_MatchID & " ORDER BY BOOKNO", cmbBookNo)
@@ -327,6 +327,34 @@ Partial Public Class fMatchBets
             Exit Sub
         End If
         AddRec()
+    End Sub
+
+    ''' <summary>
+    ''' Called by fMatchTrans's timer: the bets are reloaded when an entry was saved elsewhere since
+    ''' this panel last loaded or saved, which moves the highest TransID.
+    ''' </summary>
+    Public Sub RefreshData()
+        If GetQryResultN(Conn, "SELECT MAX(TRANSID) FROM MATCHTRANS", Nothing) = m_LastTransID Then Exit Sub
+        LoadMatchBets()
+        If Grid.RowCount > 0 Then Grid.CurrentCell = Grid.Rows(Grid.RowCount - 1).Cells(0)
+    End Sub
+
+    ''' <summary>
+    ''' A declared match takes no new bets and no changes; its party summary can be opened.
+    ''' </summary>
+    Private Sub DisableMatch()
+        EnableEntry(False)
+    End Sub
+
+    Private Sub EnableMatch()
+        EnableEntry(True)
+    End Sub
+
+    Private Sub EnableEntry(ByVal bEnable As Boolean)
+        For Each c As Control In New Control() {txtRate, txtAmount, txtLK, cmbTeam, txtParty, btnAdd}
+            c.Enabled = bEnable
+        Next
+        btnPartySummary.Enabled = Not bEnable
     End Sub
 
 End Class

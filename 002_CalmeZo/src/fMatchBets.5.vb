@@ -49,4 +49,52 @@ Partial Public Class fMatchBets
     CalcTotals2(False)
   End Sub
 
+  Private Sub EntryBox_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtRate.GotFocus, txtAmount.GotFocus, txtLK.GotFocus, txtParty.GotFocus
+    ' What is typed replaces the box's text.
+    CType(sender, TextBox).SelectAll()
+  End Sub
+
+  Private Sub EntryBox_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtRate.KeyDown, txtAmount.KeyDown, txtLK.KeyDown, txtParty.KeyDown
+    ' While the party list is open, Up and Down move in the list (CSearchGrid).
+    If SGrid1.Visible Then Exit Sub
+    ' Up goes back to the previous box, Down to the bets, where Delete and Ctrl+M work.
+    If e.KeyCode = Keys.Up Then
+      SelectNextControl(CType(sender, Control), False, True, True, True)
+      e.Handled = True
+    ElseIf e.KeyCode = Keys.Down Then
+      Grid.Focus()
+      e.Handled = True
+    End If
+  End Sub
+
+  Private Sub txtAmount_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtAmount.TextChanged
+    mMain.HandleAmtChange(txtAmount)
+  End Sub
+
+  Private Sub txtParty_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtParty.TextChanged
+    ' Changed text no longer names the picked party. Picking from the list sets the text first and
+    ' m_PartyID after it, as ModifyRec does.
+    m_PartyID = 0
+  End Sub
+
+  Private Sub txtParty_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtParty.Validating
+    ' A name typed in full, without picking it from the list, is taken when the list holds it.
+    If m_PartyID <> 0 OrElse txtParty.Text = "" Then Exit Sub
+    For Each r As DataRow In m_SGrid.DataTable1.Rows
+      If String.Compare(r(0), txtParty.Text, True) = 0 Then
+        m_PartyID = r(1)
+        Exit For
+      End If
+    Next
+  End Sub
+
+  Private Sub chkCutting_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkCutting.CheckedChanged
+    CalcTotals()
+  End Sub
+
+  Private Sub cmbBookNo_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbBookNo.SelectedIndexChanged
+    ' As for cmbDay, a change made while the combo is hidden (LoadMatch) is left to LoadMatchBets.
+    If cmbBookNo.Visible Then CalcTotals()
+  End Sub
+
 End Class

@@ -211,14 +211,14 @@ Partial Public Class fMatchBets
             End If
 
             ' With StopUndeclareOld set to "1", only today's match can be undeclared. If any match
-            ' is dated after today, the system date is taken as wrong. The query result must be in
-            ' yyyy-MM-dd form, otherwise ParseExact throws. An empty result skips the check.
+            ' is dated after today, the system date is taken as wrong. An empty result skips the
+            ' check.
             If mMain.Cfg("StopUndeclareOld") = "1" Then
                 If MatchTrans.MatchDate = Date.Today Then
                     sqlLastMatchDay = "SELECT MAX(MATCHDATE) FROM MATCHMAIN"
                     result = GetQryResult(mMain.Conn, sqlLastMatchDay, Nothing)
                     If Not String.IsNullOrEmpty(result) Then
-                        lastMatchDay = Date.ParseExact(result, "yyyy-MM-dd", Nothing)
+                        lastMatchDay = CDate(result)
                         If lastMatchDay > Date.Today Then
                             MsgBox("Invalid system date. System date cannot be less than " & lastMatchDay.ToString("dd/MM/yyyy"), MsgBoxStyle.Exclamation)
                             Exit Sub
@@ -248,5 +248,41 @@ Partial Public Class fMatchBets
 
             End If
         End If
+    End Sub
+
+    Private Sub Grids_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Grid.MouseClick, PGrid.MouseClick
+        If e.Button = Windows.Forms.MouseButtons.Right Then mMain.HandleGridRightClick(CType(sender, DataGridView), e.X, e.Y)
+    End Sub
+
+    Private Sub btnPartySummary_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnPartySummary.Click
+        Dim f As New fPMSummary
+        f.MatchID = m_MatchID
+        f.Show()
+    End Sub
+
+    Private Sub btnTallyBook_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnTallyBook.Click
+        Dim f As New fMatchBook
+        f.Match = New CMatch(m_MatchID)
+        f.Show()
+    End Sub
+
+    Private Sub BtnEmail_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BtnEmail.Click
+        EMailGrid("Match Bets", Grid)
+    End Sub
+
+    Private Sub BtnEmail2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BtnEmail2.Click
+        EMailGrid("Party Book", PGrid)
+    End Sub
+
+    ''' <summary>
+    ''' Exports the grid and offers to mail it, as the report screens do.
+    ''' </summary>
+    Private Sub EMailGrid(ByVal Title As String, ByVal G As DataGridView)
+        Dim Exp As New CExport
+        Exp.Title = Title
+        Exp.Title1 = lblTeamName1.Text & " vs. " & lblTeamName2.Text
+        Exp.Title2 = "Date: " & Now.ToString("dd/MM/yyyy hh:mm:ss tt")
+        Exp.Subject = Exp.Title
+        Exp.Export(G)
     End Sub
 End Class

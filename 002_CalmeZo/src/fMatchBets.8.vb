@@ -679,4 +679,108 @@ Partial Public Class fMatchBets
         End If
     End Sub
 
+    ''' <summary>
+    ''' Takes back what DeclareMatch posted: its vouchers, the hidden rows and the results of the
+    ''' bets. With bMarkUndeclared (the user's undeclare) the match is also marked undeclared;
+    ''' DeclareMatch passes False, as it clears an earlier declaration before posting anew. Win_Team
+    ''' is kept, so fMDeclare shows the earlier result.
+    ''' </summary>
+    Private Sub UndeclareMatch(ByVal bMarkUndeclared As Boolean)
+        Dim Tran As FbTransaction = Conn.BeginTransaction
+        Try
+            ExecMatchSql("DELETE FROM ACTRANSDETAIL WHERE TRANSID IN (SELECT TRANSID FROM ACTRANSMASTER WHERE MATCHID=@MatchID AND TRANSSRC IN (@Src1,@Src2))", Tran)
+            ExecMatchSql("DELETE FROM ACTRANSMASTER WHERE MATCHID=@MatchID AND TRANSSRC IN (@Src1,@Src2)", Tran)
+            ExecMatchSql("DELETE FROM MATCHTRANS WHERE HIDDENROW='Y' AND MATCHID=@MatchID", Tran)
+            ExecMatchSql("UPDATE MATCHTRANS SET RESULTAMT=0,COMMAMT=0,TCOMMAMT=0,TCOMMAMT_2=0,REVFLAG='Y' WHERE MATCHID=@MatchID", Tran)
+            If bMarkUndeclared Then
+                ExecMatchSql("UPDATE MATCHMAIN SET DECLARED='N',ABANDON='N',REVFLAG='Y' WHERE MATCHID=@MatchID", Tran)
+            End If
+            Tran.Commit()
+        Catch ex As Exception
+            ' Nothing is taken back by halves, and a declaration does not go on over a failed undo.
+            Tran.Rollback()
+            Throw
+        End Try
+        If bMarkUndeclared Then MatchTrans.RefreshLimitChart()
+    End Sub
+
+    ''' <summary>
+    ''' Runs one statement of UndeclareMatch: @MatchID is this match, @Src1 and @Src2 the sources of
+    ''' the vouchers that DeclareMatch posts.
+    ''' </summary>
+    Private Sub ExecMatchSql(ByVal Sql As String, ByVal Tran As FbTransaction)
+        Using Cmd As New FbCommand(Sql, Conn, Tran)
+            Cmd.Parameters.AddWithValue("@MatchID", m_MatchID)
+            Cmd.Parameters.AddWithValue("@Src1", CInt(Constants.eTransSrc.Declaration))
+            Cmd.Parameters.AddWithValue("@Src2", CInt(Constants.eTransSrc.PartnershipProfit))
+            Cmd.ExecuteNonQuery()
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' A party whose results go to another account (PartyMaster.TrfAcTo) gets its amount taken off
+    ''' again in the voucher V, and that account gets it, so the amount ends in the other ledger.
+    ''' </summary>
+    Private Sub CheckTrfAcTo(ByVal V As CVoucher, ByVal PartyID As Integer, ByVal Amount As Decimal, ByVal MatchName As String, ByVal Tran As FbTransaction)
+        If Amount = 0 Then Exit Sub
+        Dim Party, TrfParty As String
+        Dim TrfID As Integer
+        Using Cmd As New FbCommand("SELECT P.PARTY,T.PARTYID,T.PARTY FROM PARTYMASTER P INNER JOIN PARTYMASTER T ON P.TRFACTO=T.PARTYID WHERE P.PARTYID=@PartyID AND T.PARTYID<>P.PARTYID", Conn, Tran)
+            Cmd.Parameters.AddWithValue("@PartyID", PartyID)
+            Using R As FbDataReader = Cmd.ExecuteReader
+                If Not R.Read Then Exit Sub
+                Party = R(0) : TrfID = R(1) : TrfParty = R(2)
+            End Using
+        End Using
+
+        Dim RC As Integer = V.AddBlankRow
+        V.Rows(RC - 1).SubID = RC
+        V.Rows(RC - 1).PartyID = PartyID
+        V.Rows(RC - 1).Narration = "Trf. to " & TrfParty & " (" & MatchName & ")"
+        V.Rows(RC - 1).Amount = 0 - Amount
+
+        RC = V.AddBlankRow
+        V.Rows(RC - 1).SubID = RC
+        V.Rows(RC - 1).PartyID = TrfID
+        V.Rows(RC - 1).Narration = IIf(Amount > 0, "Loss - ", "Profit - ") & Party & " (" & MatchName & ")"
+        V.Rows(RC - 1).Amount = Amount
+    End Sub
+
+    ''' <summary>
+    ''' Started by DeclareMatch after its commit: the result goes by mail to the address that
+    ''' fMain.AutoBackupGMail sends the backup to; with no address set there is nothing to do. It runs
+    ''' beside the screen, which goes on using Conn, so it reads through a connection of its own and
+    ''' shows nothing. The winner is read here, as WT comes from the match row read before the
+    ''' declaration.
+    ''' </summary>
+    Private Sub BackgroundWorker1_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker1.DoWork
+        Dim sTo As String = Cfg("EMail-SendTo")
+        If String.IsNullOrEmpty(sTo) Then Exit Sub
+        Dim sMatch As String = ""
+        Dim sMsg As String = ""
+        Using Cn As New FbConnection(Conn.ConnectionString), Cmd As New FbCommand("SELECT T1.TEAMNAME || ' vs. ' || T2.TEAMNAME || ' - ' || " _
+                & "DECODE(M.WIN_TEAM,1,T1.TEAMNAME,2,T2.TEAMNAME,IIF(M.ABANDON='Y','Abandoned','Match Draw')),P.PARTY," _
+                & "A.MATCH+A.SESSION+A.PLAYER+A.METER+A.KHADDA+A.MCOMM+A.SCOMM+A.PCOMM+A.KCOMM FROM MATCHSUMMARY9 A " _
+                & "INNER JOIN PARTYMASTER P ON A.PARTYID=P.PARTYID INNER JOIN MATCHMAIN M ON A.MATCHID=M.MATCHID " _
+                & "INNER JOIN TEAMMASTER T1 ON M.TEAM1=T1.TEAMID INNER JOIN TEAMMASTER T2 ON M.TEAM2=T2.TEAMID " _
+                & "WHERE A.MATCHID=@MatchID ORDER BY P.PARTY", Cn)
+            Cn.Open()
+            Cmd.Parameters.AddWithValue("@MatchID", m_MatchID)
+            Using R As FbDataReader = Cmd.ExecuteReader
+                While R.Read
+                    sMatch = R(0)
+                    sMsg &= R(1) & " : " & FmtAmtC(R(2)) & vbCrLf
+                End While
+            End Using
+        End Using
+        If sMsg = "" Then Exit Sub
+
+        Dim cm As New CEMailCDO
+        cm.NoMsg = True
+        cm.EMailTo = sTo
+        cm.Subject = "(" & mRegInfo.Company & ")(RESULT) : " & sMatch
+        cm.Msg = sMsg
+        cm.SendMail()
+    End Sub
+
 End Class

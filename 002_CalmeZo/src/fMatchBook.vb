@@ -281,8 +281,8 @@ Public Class fMatchBook
         XPO.Title = "Tally Bets"
         XPO.Title2 = "Date: " & Now.ToString("dd/MM/yyyy hh:mm:ss tt")
         ' Only the tallied list in Grid2 is exported.
-        XPO.Export(Grid2)
         XPO.Subject = XPO.Title
+        XPO.Export(Grid2)
     End Sub
 
 

@@ -185,9 +185,9 @@ Public Class fMatchLedger
       .Title = "Match Ledger"
       .Title1 = "Date: " & Now.ToString("dd/MM/yyyy hh:mm:ss tt")
       .Title2 = "Period: " & lblFromDt.Text & " To " & lblToDate.Text
-      .Export(Grid)
       .Subject = .Title
       .Msg = ""
+      .Export(Grid)
     End With
   End Sub
 

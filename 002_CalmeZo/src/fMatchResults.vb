@@ -157,9 +157,9 @@ Public Class fMatchResults
         obj.Title = "Match Results"
         obj.Title1 = "Date: " & Now.ToString("dd/MM/yyyy hh:mm:ss tt")
         obj.Title2 = "Period: " & lblFromDt.Text & " To " & lblToDt.Text
-        obj.Export((Me.Grid))
         obj.Subject = obj.Title
         obj.Msg = ""
+        obj.Export((Me.Grid))
     End Sub
 
 #End Region

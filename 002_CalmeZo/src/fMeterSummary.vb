@@ -327,8 +327,8 @@ Public Class fMeterSummary
         Dim ex As New CExport
         ex.Title = "Party Meter Bets"
         ex.Title2 = "Date: " & Now.ToString("dd/MM/yyyy hh:mm:ss tt")
-        ex.Export(Me.Grid)
         ex.Subject = ex.Title
+        ex.Export(Me.Grid)
     End Sub
     Private Sub uba1_Click(ByVal sender As System.Object, ByVal e As UBAClickEventArgs) Handles uba1.Click
         Select Case e.Key

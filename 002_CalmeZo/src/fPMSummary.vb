@@ -148,8 +148,8 @@ Public Class fPMSummary
         Dim Exp As New CExport()
         Exp.Title = "Party Match Bets"
         Exp.Title2 = "Date: " & Now.ToString("dd/MM/yyyy hh:mm:ss tt")
-        Exp.Export(Grid)
         Exp.Subject = Exp.Title
+        Exp.Export(Grid)
     End Sub
     Private Sub Period()
         Dim frm As New fGetDate

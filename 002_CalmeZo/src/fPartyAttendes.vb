@@ -120,9 +120,9 @@ Public Class fPartyAttendes
         Dim X As New CExport
         X.Title = "Party Attandes"
         X.Title1 = "Filter Days: " & txtDays.Text
-        X.Export(Grid)
         X.Subject = X.Title
         X.Msg = ""
+        X.Export(Grid)
 
     End Sub
 

@@ -163,10 +163,10 @@ Public Class fPartyHide
         oEx.Title = "Party Hide List"
 
         oEx.Title1 = "Date: " & Now.ToString("dd/MM/yyyy hh:mm:ss tt")
-        oEx.Export(Grid)
 
         oEx.Subject = oEx.Title
         oEx.Msg = "Part Hide List"
+        oEx.Export(Grid)
 
     End Sub
 

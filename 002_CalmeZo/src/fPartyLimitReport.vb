@@ -113,8 +113,8 @@ Public Class fPartyLimitReport
         Dim ce As New CExport
         ce.Title = " Party Limit"
         ce.Title2 = "Date: " & Now.ToString("dd/MM/yyyy hh:mm:ss tt")
-        ce.Export(Grid)
         ce.Subject = ce.Title
+        ce.Export(Grid)
     End Sub
 
     Private Sub uba1_Click(ByVal sender As Object, ByVal e As UBAClickEventArgs) Handles uba1.Click

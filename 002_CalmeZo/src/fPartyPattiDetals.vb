@@ -148,8 +148,8 @@ Public Class fPartyPattiDetals
         Dim Ex As New CExport
         Ex.Title = " Party Limit"
         Ex.Title2 = "Date: " & Now.ToString("dd/MM/yyyy hh:mm:ss tt")
-        Ex.Export(Grid)
         Ex.Subject = Ex.Title
+        Ex.Export(Grid)
     End Sub
 
     Private Sub uba1_Click(ByVal sender As Object, ByVal e As UBAClickEventArgs) Handles uba1.Click

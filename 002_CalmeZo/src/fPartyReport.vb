@@ -147,8 +147,8 @@ Public Class fPartyReport
         x.Title = "Patti Details"
         ' The timestamp uses a 12-hour clock with AM/PM.
         x.Title2 = "Date: " & Now.ToString("dd/MM/yyyy hh:mm:ss tt")
-        x.Export(Me.Grid)
         x.Subject = x.Title
+        x.Export(Me.Grid)
     End Sub
 
     Private Sub cmbGroups_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbGroups.SelectedIndexChanged

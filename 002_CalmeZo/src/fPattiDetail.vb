@@ -35,6 +35,8 @@ Public Class fPattiDetail
                 Me.MatchID = F.MatchID
                 F.Close()
                 MakeGrids()
+                RefreshGrid()
+                Grid.Visible = True
             Else
                 ' Closing from the Shown handler is wrapped so that a failed close leaves the form
                 ' open and Shown still returns.
@@ -424,8 +426,8 @@ Public Class fPattiDetail
             ' With hh and tt, the export time is shown on a 12-hour clock.
             .Title2 = "Date: " & Now.ToString("dd/MM/yyyy hh:mm:ss tt")
 
-            .Export(Grid)
             .Subject = .Title
+            .Export(Grid)
         End With
 
     End Sub

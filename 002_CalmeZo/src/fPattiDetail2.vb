@@ -215,9 +215,9 @@ Public Class fPattiDetail2
         oEx.Title = "Patti Details"
 
         oEx.Title2 = "Date: " & Now.ToString("dd/MM/yyyy hh:mm:ss tt")
-        oEx.Export(Grid)
 
         oEx.Subject = oEx.Title
+        oEx.Export(Grid)
 
     End Sub
 

@@ -216,8 +216,8 @@ Public Class fPlayerSummary2
         Dim E As New CExport
         E.Title = "Summary Player Bets"
         E.Title2 = "Date: " & Now.ToString("dd/MM/yyyy hh:mm:ss tt")
-        E.Export(Grid)
         E.Subject = E.Title
+        E.Export(Grid)
     End Sub
 
     Private Sub uba1_Click(ByVal sender As Object, ByVal e As UBAClickEventArgs) Handles uba1.Click

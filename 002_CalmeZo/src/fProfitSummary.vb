@@ -369,9 +369,9 @@ Public Class fProfitSummary
 
         ex.Title2 = "Date: " & Now.ToString("dd/MM/yyyy hh:mm:ss tt")
 
-        ex.Export(Grid)
 
         ex.Subject = ex.Title
+        ex.Export(Grid)
     End Sub
 
     Private Sub uba1_Click(ByVal sender As Object, ByVal e As UBAClickEventArgs) Handles uba1.Click

@@ -127,8 +127,8 @@ Public Class fSchedule
     Private Sub Email()
         Dim ex As CExport = New CExport()
         ex.Title = "Match Schedule"
-        ex.Export(Grid)
         ex.Subject = ex.Title
+        ex.Export(Grid)
     End Sub
 
     Private Sub cmbSport_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbMonth.SelectedIndexChanged

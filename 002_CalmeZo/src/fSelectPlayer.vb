@@ -26,7 +26,7 @@ Public Class fSelectPlayer
     End Sub
 
     Private Sub fSelSession_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-        FI = New CFormInfo(Me.Text, Me)
+        If Not Modal Then FI = New CFormInfo(Me.Text, Me)
         With uba1
             .AddStdButton("Select")
             .AddStdButton("Close")
@@ -41,9 +41,8 @@ Public Class fSelectPlayer
             Grid.DataSource = dt
             Grid.Columns(0).Width = 300
             Grid.Columns(1).Width = 300
-            ' Column 2 carries PlayerID from the select list; width 0 hides it but keeps it
-            ' readable in SelectOK.
-            Grid.Columns(2).Width = 0
+            ' Column 2 carries PlayerID from the select list; hidden, it stays readable in SelectOK.
+            Grid.Columns(2).Visible = False
             ' An empty result has no rows to index, so the starting cell is only set when rows
             ' exist.
             If Grid.Rows.Count > 0 Then

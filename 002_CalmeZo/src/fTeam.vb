@@ -46,6 +46,7 @@ Public Class fTeam
         If GetQryResultN(Conn, "Select TeamID from TeamMaster where TeamName='" & txtTeam.Text.Replace("'", "''") & "' and TeamID<>" & mCM.ID, Nothing) <> 0 Then
             MsgBox("This team name already exists.", MsgBoxStyle.Exclamation, "Duplicate Entry") : e.Cancel = True : txtTeam.Focus() : Exit Sub
         End If
+        If cmbGroup.Text = "" Then MsgBox("Team Group Not Seleted...", MsgBoxStyle.Critical) : e.Cancel = True : Exit Sub
     End Sub
 
     Private Sub mCM_ModeChanged(ByVal e As ModeChangeEventArgs) Handles mCM.ModeChanged
@@ -60,7 +61,6 @@ Public Class fTeam
     Private Sub mCM_SaveValues(ByVal e As CalmeZo.RowValueEventArgs) Handles mCM.SaveValues
         UpdatePlayerIDs()
         e.DataRow("GroupID") = cmbGroup.SelectedItem.ItemData
-        If cmbGroup.Text = "" Then MsgBox("Team Group Not Seleted...", MsgBoxStyle.Critical)
     End Sub
 
     Private Sub mCM_ShowValues(ByVal e As CalmeZo.RowValueEventArgs) Handles mCM.ShowValues

@@ -46,7 +46,7 @@ Namespace My
         
         <Global.System.Configuration.UserScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.Configuration.DefaultSettingValueAttribute("N:\CalmeZo")>  _
+         Global.System.Configuration.DefaultSettingValueAttribute("/var/lib/calmezo")>  _
         Public Property DBPath() As String
             Get
                 Return CType(Me("DBPath"),String)

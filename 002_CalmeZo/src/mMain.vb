@@ -1,0 +1,201 @@
+Imports System.Configuration
+Imports System.IO
+Imports NetServ.Net.Json
+
+''' <summary>
+''' The program's start and the globals and routines that every screen shares.
+''' </summary>
+Public Module mMain
+    Public Conn As FbConnection
+    Public Cfg As CConfig
+    Public mUser As New CLogin
+    Public mRegInfo As CRegInfo
+    Public StdColors As CColors
+    Public TabStrip As UTabStrip
+    Public CompID As Integer
+    Public CompCode As String = ""
+    Public DBPath As String
+    Public App_Portal As String
+    Public Daysleft As Integer
+    Public Expired As Boolean
+    Public VChCount As Integer
+    Public PChCount As Integer
+    Public PlChCount As Integer
+    Public Rate_Server As String
+    Public Rate_Loc As String
+    Public Const KStr As String = "K"
+
+    Public Sub Main()
+        Application.EnableVisualStyles()
+        If Not InitLicence() Then Exit Sub
+        If mRegInfo.PaymentDue Then fPaymentDue.ShowDialog()
+        If Not OpenCompany() Then Exit Sub
+
+        mUser.InitUser("admin")
+        If New fLogin2().ShowDialog() <> DialogResult.OK Then Exit Sub
+
+        fDisclaimer.ShowDialog()
+        Application.Run(fMain)
+    End Sub
+
+    ''' <summary>
+    ''' The licence check; an unlicensed copy runs as the demo. False when the program must quit.
+    ''' </summary>
+    Public Function InitLicence() As Boolean
+        StdColors = New CColors
+        mRegInfo = New CRegInfo
+        mRegInfo.InitRegInfo()
+        If mRegInfo.Quit Then Return False
+        If Not mRegInfo.RegOK Then mRegInfo.StartDemo()
+        Expired = mRegInfo.Expired
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' Picks the company from COMP.fdb and opens its database, brought up to date by cUpdateDB.
+    ''' </summary>
+    Public Function OpenCompany() As Boolean
+        If DBPath Is Nothing Then DBPath = My.Settings.DBPath
+        If Not New fSelComp().ShowCompanyList() Then Return False
+        Conn = New FbConnection(GetConnString(IIf(String.IsNullOrEmpty(CompCode), "DBCBM.fdb", "DBC-" & CompCode & ".fdb")))
+        Conn.Open()
+        Cfg = New CConfig
+        Call New cUpdateDB().Update()
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' The embedded engine opens the file itself when no ServerName is set, so the path is made a
+    ''' real one.
+    ''' </summary>
+    Public Function GetConnString(ByVal dbFile As String) As String
+        Dim sFile As String = Path.Combine(DBPath, dbFile).Replace("\", "/")
+        If String.IsNullOrEmpty(My.Settings.ServerName) Then
+            Return "ServerType=Embedded;ClientLibrary=libfbclient.so.2;Database=" & sFile & ";User=SYSDBA;Password=masterkey;Charset=UTF8"
+        End If
+        Return "DataSource=" & My.Settings.ServerName & ";Database=" & sFile & ";User=SYSDBA;Password=masterkey;Charset=UTF8"
+    End Function
+
+    Public Sub GetAppPortal()
+        App_Portal = ConfigurationManager.AppSettings("AppPortal")
+    End Sub
+
+    Public Function GetRegValue(ByVal Section As String, ByVal Key As String, ByVal DefValue As Object) As String
+        Return GetSetting("CalmeZo", Section, Key, DefValue)
+    End Function
+
+    Public Sub SetRegValue(ByVal Section As String, ByVal Key As String, ByVal Value As String)
+        SaveSetting("CalmeZo", Section, Key, Value)
+    End Sub
+
+    Public Sub IncVChCount()
+        VChCount += 1
+    End Sub
+
+    Public Function FmtAmt(ByVal Amt As Object) As String
+        Return Format(Val(Amt), "0.##")
+    End Function
+
+    ''' <summary>
+    ''' Thousands separated, for the amount columns and team positions.
+    ''' </summary>
+    Public Function FmtAmtC(ByVal Amt As Object) As String
+        Return Format(Val(Amt), "#,##0.##")
+    End Function
+
+    Public Function FmtBal(ByVal Amt As Object) As String
+        Return Format(Val(Amt), "#,##0.00")
+    End Function
+
+    Public Function FmtFbDate(ByVal D As Date) As String
+        Return "'" & D.ToString("yyyy-MM-dd", Globalization.CultureInfo.InvariantCulture) & "'"
+    End Function
+
+    Public Function FmtFBStr(ByVal S As Object) As String
+        Return "'" & Replace(eNull(S), "'", "''") & "'"
+    End Function
+
+    Public Function GetAmtColor(ByVal Amt As Decimal) As Color
+        If Amt < 0 Then Return Color.FromArgb(255, 150, 150)
+        If Amt > 0 Then Return Color.FromArgb(150, 230, 150)
+        Return Color.White
+    End Function
+
+    Public Function GetAmtColor2(ByVal Amt As Decimal) As Color
+        If Amt < 0 Then Return Color.FromArgb(255, 200, 200)
+        Return Color.White
+    End Function
+
+    Public Sub SetFormColors(ByVal F As Form)
+        F.BackColor = Color.FromArgb(235, 252, 255)
+        F.KeyPreview = True
+    End Sub
+
+    Public Sub SetIcons(ByVal F As Form)
+        F.ShowIcon = False
+    End Sub
+
+    Public Sub DeleteRecords(ByVal Table As String, ByVal Where As String, ByVal Trn As FbTransaction)
+        ExecuteImmediate(If(Trn Is Nothing, Conn, Trn.Connection), "DELETE FROM " & Table & " WHERE " & Where, Trn)
+    End Sub
+
+    Public Function GetUniqueID(ByVal Cn As FbConnection, ByVal Trn As FbTransaction, ByVal Generator As String) As Integer
+        Return GetQryResult(Cn, "SELECT GEN_ID(" & Generator & ",1) FROM RDB$DATABASE", Trn)
+    End Function
+
+    ''' <summary>
+    ''' Moves to the next row, below the current one, whose text in column Col starts with the
+    ''' typed character.
+    ''' </summary>
+    Public Sub GridKeyPress(ByVal KeyChar As Char, ByVal Grid As DataGridView, ByVal Col As Integer)
+        Dim Start As Integer = If(Grid.CurrentRow Is Nothing, 0, Grid.CurrentRow.Index + 1)
+        For i As Integer = 0 To Grid.Rows.Count - 1
+            Dim r As DataGridViewRow = Grid.Rows((Start + i) Mod Grid.Rows.Count)
+            If r.Visible AndAlso eNull(r.Cells(Col).Value).StartsWith(KeyChar, StringComparison.OrdinalIgnoreCase) Then
+                Grid.CurrentCell = r.Cells(Col)
+                Exit Sub
+            End If
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' A right click selects the cell under the mouse.
+    ''' </summary>
+    Public Sub HandleGridRightClick(ByVal Grid As DataGridView, ByVal X As Integer, ByVal Y As Integer)
+        Dim hit As DataGridView.HitTestInfo = Grid.HitTest(X, Y)
+        If hit.RowIndex >= 0 AndAlso hit.ColumnIndex >= 0 AndAlso Grid.Rows(hit.RowIndex).Cells(hit.ColumnIndex).Visible Then
+            Grid.CurrentCell = Grid.Rows(hit.RowIndex).Cells(hit.ColumnIndex)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Keeps an amount box to the characters that Val reads.
+    ''' </summary>
+    Public Sub HandleAmtChange(ByVal T As TextBox)
+        Dim s As String = New String(T.Text.Where(Function(c) Char.IsDigit(c) Or c = "." Or c = "-").ToArray)
+        If s <> T.Text Then
+            T.Text = s
+            T.SelectionStart = s.Length
+        End If
+    End Sub
+
+    Public Function GetMaxDate() As Date
+        Dim d As Object = GetQryResult(Conn, "SELECT MAX(TRANSDATE) FROM ACTRANSMASTER", Nothing)
+        If IsDBNull(d) OrElse d Is Nothing Then Return Now.Date
+        Return d
+    End Function
+
+    Public Function GetMonthLastDate(ByVal D As Date) As Date
+        Return New Date(D.Year, D.Month, Date.DaysInMonth(D.Year, D.Month))
+    End Function
+
+    Public Function ParseJSONObject(ByVal Data As String) As JsonObject
+        Return New JsonParser(New StringReader(Data), True).ParseObject()
+    End Function
+
+    Public Sub EditVoucher(ByVal TransID As Integer, ByVal PartyID As Integer)
+        Dim F As New fVoucher
+        F.TransID = TransID
+        F.Show()
+    End Sub
+End Module
