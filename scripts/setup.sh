@@ -5,7 +5,7 @@
 set -e
 cd "$(dirname "$0")/.."
 need=""
-for p in mono-complete xvfb xauth firebird3.0-server-core firebird3.0-utils libfbclient2 cups printer-driver-cups-pdf; do
+for p in mono-complete xvfb xauth firebird3.0-server-core firebird3.0-utils libfbclient2 cups printer-driver-cups-pdf fonts-crosextra-carlito; do
     dpkg -s "$p" >/dev/null 2>&1 || need="$need $p"
 done
 if [ -n "$need" ]; then

@@ -17,6 +17,7 @@ if ! (exec 3<>/dev/tcp/localhost/8001) 2>/dev/null; then
 fi
 # CUPS (set up by setup.sh) for printing.
 /etc/init.d/cups status >/dev/null 2>&1 || /etc/init.d/cups start >/dev/null
-export MONO_IOMAP=all
+# CRegInfo.SetDateFormat asks Windows for dd/MM/yyyy dates; en_GB gives them here.
+export MONO_IOMAP=all LANG=en_GB.UTF-8
 cd "$bin"
 if [ -n "${DISPLAY:-}" ]; then exec mono CalmeZo.exe; else exec xvfb-run -a mono CalmeZo.exe; fi

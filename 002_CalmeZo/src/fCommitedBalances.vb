@@ -197,6 +197,7 @@ Public Class fCommitedBalances
         If PartyID > 0 Then
             Dim fPLedg As New fPartyLedger
             fPLedg.PartyID = PartyID
+            fPLedg.MdiParent = fMain
             fPLedg.Show()
         End If
 

@@ -284,6 +284,7 @@ Public Class fCupPSummary
         F.CupID = Me.CupID
         ' Only party rows set Cells(1).Tag. Heading, blank and total rows leave it empty.
         F.PartyID = Grid.Rows(e.RowIndex).Cells(1).Tag
+        F.MdiParent = fMain
         F.Show()
     End Sub
     Private Sub Grid_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Grid.MouseClick

@@ -331,9 +331,11 @@ Partial Public Class fMatchBets
 
     ''' <summary>
     ''' Called by fMatchTrans's timer: the bets are reloaded when an entry was saved elsewhere since
-    ''' this panel last loaded or saved, which moves the highest TransID.
+    ''' this panel last loaded or saved, which moves the highest TransID. Not while a bet is loaded
+    ''' for change, as the reload would put the next serial number in txtSNo, which AddRec saves.
     ''' </summary>
     Public Sub RefreshData()
+        If m_TransID <> 0 Then Exit Sub
         If GetQryResultN(Conn, "SELECT MAX(TRANSID) FROM MATCHTRANS", Nothing) = m_LastTransID Then Exit Sub
         LoadMatchBets()
         If Grid.RowCount > 0 Then Grid.CurrentCell = Grid.Rows(Grid.RowCount - 1).Cells(0)

@@ -185,6 +185,7 @@ Partial Public Class fMatchBets
             .MatchID = m_MatchID
             .PartyID = CInt(PGrid.Rows(e.RowIndex).Tag)
             .BetMode = fBetDetails.enBetMode.Match
+            .MdiParent = fMain
             .Show()
         End With
     End Sub
@@ -257,12 +258,14 @@ Partial Public Class fMatchBets
     Private Sub btnPartySummary_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnPartySummary.Click
         Dim f As New fPMSummary
         f.MatchID = m_MatchID
+        f.MdiParent = fMain
         f.Show()
     End Sub
 
     Private Sub btnTallyBook_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnTallyBook.Click
         Dim f As New fMatchBook
         f.Match = New CMatch(m_MatchID)
+        f.MdiParent = fMain
         f.Show()
     End Sub
 

@@ -269,6 +269,7 @@ Public Class fMatchBook
         f.MatchID = Match.ID
         f.PartyID = PartyID
         f.BetMode = fBetDetails.enBetMode.Match
+        f.MdiParent = fMain
         f.Show()
     End Sub
 

@@ -182,8 +182,9 @@ Public Class fMeterBets
     End Sub
 
     Private Sub btnSummary_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSummary.Click
-        Dim f As New fMeterSummary
-        f.MatchID = m_MatchID
+        ' The report is made fMain's MDI child before it shows, as its Load (CFormInfo) makes it;
+        ' Mono would run a Load again if that came after.
+        Dim f As New fMeterSummary With {.MatchID = m_MatchID, .MdiParent = fMain}
         f.Show()
     End Sub
 

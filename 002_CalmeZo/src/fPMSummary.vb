@@ -132,6 +132,7 @@ Public Class fPMSummary
         Dim frm As New fPartyMatchBets
         frm.MatchID = Me.MatchID
         frm.PartyID = Grid.Rows(e.RowIndex).Cells(1).Tag
+        frm.MdiParent = fMain
         frm.Show()
     End Sub
     Private Sub Grid_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)

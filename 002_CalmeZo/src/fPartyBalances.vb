@@ -478,6 +478,7 @@ Public Class fPartyBalances
         If iPartyID > 0 Then
             Dim FBL As New fPartyLedger
             FBL.PartyID = iPartyID
+            FBL.MdiParent = fMain
             Try
                 FBL.Show()
             Catch ex As Exception

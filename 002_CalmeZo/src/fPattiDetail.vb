@@ -382,6 +382,7 @@ Public Class fPattiDetail
                 .PartyID = CInt(Me.Grid.Rows(e.RowIndex).Cells(1).Tag)
                 .Runs = Me.Runs
                 .BetMode = fBetDetails.enBetMode.Session
+                .MdiParent = fMain
                 .Show()
             End With
         End If

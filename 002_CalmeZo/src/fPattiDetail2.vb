@@ -179,6 +179,7 @@ Public Class fPattiDetail2
                 .PartyID = CInt(Grid.Rows(e.RowIndex).Cells(1).Tag)
                 .Runs = Runs
                 .BetMode = fBetDetails.enBetMode.Session
+                .MdiParent = fMain
                 .Show()
             End With
         End If

@@ -218,9 +218,9 @@ Public Class fPlayerBets
     End Sub
 
     Private Sub btnSummary_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSummary.Click
-        Dim f As New fPlayerSummary2
-        f.MatchID = m_MatchID
-        f.Innings = cmbInnings.SelectedIndex + 1
+        ' The report is made fMain's MDI child before it shows, as its Load (CFormInfo) makes it;
+        ' Mono would run a Load again if that came after.
+        Dim f As New fPlayerSummary2 With {.MatchID = m_MatchID, .Innings = cmbInnings.SelectedIndex + 1, .MdiParent = fMain}
         f.Show()
     End Sub
 

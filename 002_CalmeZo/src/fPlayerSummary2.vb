@@ -198,6 +198,7 @@ Public Class fPlayerSummary2
         F.BetMode = fBetDetails.enBetMode.Player
         F.PartyID = CInt(Val(Grid.CurrentRow.Cells(1).Tag))
         F.MatchID = MatchID
+        F.MdiParent = fMain
         F.Show()
     End Sub
     Private Sub Grid_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)

@@ -267,6 +267,7 @@ Public Class fTrial
         If (PartyID > 0) Then
             With New fPartyLedger
                 .PartyID = PartyID
+                .MdiParent = fMain
                 Try
                     .Show()
                 Catch ex As Exception

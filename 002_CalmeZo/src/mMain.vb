@@ -196,6 +196,7 @@ Public Module mMain
     Public Sub EditVoucher(ByVal TransID As Integer, ByVal PartyID As Integer)
         Dim F As New fVoucher
         F.TransID = TransID
+        F.MdiParent = fMain
         F.Show()
     End Sub
 End Module
