@@ -1,7 +1,8 @@
 ' Stand-in for the CalmeZo web portal (mMain.App_Portal: licence, activation, party-name check,
 ' match schedule, new versions) and for the migration service that CMigrate posts JSON to, on
 ' localhost only. Licence and activation calls always refuse; the rest is answered from the text
-' files in the data folder, and what is posted to /svc/migrate-old-data is kept in the inbox folder.
+' files in the data folder, and what is posted to /svc/migrate-old-data is kept in the inbox folder
+' (a GET there reads it back).
 ' Usage: mono Portal.exe [data folder] [inbox folder] [prefix]; defaults: ../data and ../inbox beside
 ' bin/, http://localhost:8001/.
 Imports System.IO
@@ -67,14 +68,19 @@ Module Portal
                 End If
                 Exit Sub
             Case "/svc/migrate-old-data"
-                ' CMigrate: one JSON object per post, kept as one line.
-                Dim body As String
-                Using r As New StreamReader(ctx.Request.InputStream, Encoding.UTF8)
-                    body = r.ReadToEnd()
-                End Using
-                Directory.CreateDirectory(InboxDir)
-                File.AppendAllText(Path.Combine(InboxDir, "migrate-old-data.jsonl"), body.Replace(vbCr, " ").Replace(vbLf, " ") & vbLf)
-                reply = "{""status"":""ok""}"
+                ' CMigrate posts one JSON object a time, kept as one line; a GET reads back what is kept.
+                Dim kept As String = Path.Combine(InboxDir, "migrate-old-data.jsonl")
+                If ctx.Request.HttpMethod = "GET" Then
+                    reply = If(File.Exists(kept), File.ReadAllText(kept), "")
+                Else
+                    Dim body As String
+                    Using r As New StreamReader(ctx.Request.InputStream, Encoding.UTF8)
+                        body = r.ReadToEnd()
+                    End Using
+                    Directory.CreateDirectory(InboxDir)
+                    File.AppendAllText(kept, body.Replace(vbCr, " ").Replace(vbLf, " ") & vbLf)
+                    reply = "{""status"":""ok""}"
+                End If
             Case Else
                 NotFound(ctx)
                 Exit Sub
