@@ -404,6 +404,8 @@ lblMod:
         RScrollChange()
     End Sub
     Private Sub RScrollChange(Optional Force As Boolean = False)
+        ' Mono raises ValueChanged when Init sets Minimum, before RefreshRTable makes the list.
+        If m_RTable Is Nothing Then Exit Sub
         If m_RTable.Rows.Count = 0 Then
             ClearData()
             Exit Sub

@@ -212,6 +212,8 @@ Public Class CSearchGrid
         End If
 
         If m_Grid.Visible = False Then m_Grid.Visible = True
+        ' Mono leaves a filtered grid with no current row, which Enter and the arrows read.
+        If m_Grid.CurrentRow Is Nothing AndAlso m_Grid.RowCount > 0 Then m_Grid.CurrentCell = m_Grid.Rows(0).Cells(0)
         Return blnDataAvail
     End Function
 

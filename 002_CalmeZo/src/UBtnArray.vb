@@ -171,6 +171,8 @@ Public Class UBtnArray
     ''' </summary>
     Default Public ReadOnly Property Item(ByVal Key As String) As Button
         Get
+            ' A key that was not added gives Nothing, as CMaster2 tests for Preview and Print.
+            If Not Btns.Contains("btn" & Key) Then Return Nothing
             Return Btns.Item("btn" & Key)
         End Get
     End Property

@@ -111,7 +111,7 @@ Partial Class fKhaddaBets
         Me.Label6.BackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(20, Byte), Integer), CType(CType(40, Byte), Integer))
         Me.Label6.Font = New System.Drawing.Font("Segoe UI", 10.75!, System.Drawing.FontStyle.Bold)
         Me.Label6.ForeColor = System.Drawing.Color.White
-        Me.Label6.Location = New System.Drawing.Point(299, 85)
+        Me.Label6.Location = New System.Drawing.Point(150, 85)
         Me.Label6.Name = "Label6"
         Me.Label6.Size = New System.Drawing.Size(51, 24)
         Me.Label6.TabIndex = 5
@@ -122,7 +122,7 @@ Partial Class fKhaddaBets
         '
         Me.txtSNo.BackColor = System.Drawing.Color.Gold
         Me.txtSNo.Font = New System.Drawing.Font("Verdana", 11.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.txtSNo.Location = New System.Drawing.Point(299, 110)
+        Me.txtSNo.Location = New System.Drawing.Point(150, 110)
         Me.txtSNo.Name = "txtSNo"
         Me.txtSNo.ReadOnly = True
         Me.txtSNo.Size = New System.Drawing.Size(51, 26)
@@ -135,7 +135,7 @@ Partial Class fKhaddaBets
         Me.Label7.BackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(20, Byte), Integer), CType(CType(40, Byte), Integer))
         Me.Label7.Font = New System.Drawing.Font("Segoe UI", 10.75!, System.Drawing.FontStyle.Bold)
         Me.Label7.ForeColor = System.Drawing.Color.White
-        Me.Label7.Location = New System.Drawing.Point(353, 85)
+        Me.Label7.Location = New System.Drawing.Point(204, 85)
         Me.Label7.Name = "Label7"
         Me.Label7.Size = New System.Drawing.Size(80, 24)
         Me.Label7.TabIndex = 7
@@ -145,7 +145,7 @@ Partial Class fKhaddaBets
         'txtRuns1
         '
         Me.txtRuns1.Font = New System.Drawing.Font("Verdana", 11.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.txtRuns1.Location = New System.Drawing.Point(353, 110)
+        Me.txtRuns1.Location = New System.Drawing.Point(204, 110)
         Me.txtRuns1.Name = "txtRuns1"
         Me.txtRuns1.Size = New System.Drawing.Size(80, 26)
         Me.txtRuns1.TabIndex = 8
@@ -156,7 +156,7 @@ Partial Class fKhaddaBets
         Me.Label8.BackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(20, Byte), Integer), CType(CType(40, Byte), Integer))
         Me.Label8.Font = New System.Drawing.Font("Segoe UI", 10.75!, System.Drawing.FontStyle.Bold)
         Me.Label8.ForeColor = System.Drawing.Color.White
-        Me.Label8.Location = New System.Drawing.Point(436, 85)
+        Me.Label8.Location = New System.Drawing.Point(287, 85)
         Me.Label8.Name = "Label8"
         Me.Label8.Size = New System.Drawing.Size(80, 24)
         Me.Label8.TabIndex = 9
@@ -166,7 +166,7 @@ Partial Class fKhaddaBets
         'txtRuns2
         '
         Me.txtRuns2.Font = New System.Drawing.Font("Verdana", 11.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.txtRuns2.Location = New System.Drawing.Point(436, 110)
+        Me.txtRuns2.Location = New System.Drawing.Point(287, 110)
         Me.txtRuns2.Name = "txtRuns2"
         Me.txtRuns2.Size = New System.Drawing.Size(80, 26)
         Me.txtRuns2.TabIndex = 10
@@ -177,7 +177,7 @@ Partial Class fKhaddaBets
         Me.Label11.BackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(20, Byte), Integer), CType(CType(40, Byte), Integer))
         Me.Label11.Font = New System.Drawing.Font("Segoe UI", 10.75!, System.Drawing.FontStyle.Bold)
         Me.Label11.ForeColor = System.Drawing.Color.White
-        Me.Label11.Location = New System.Drawing.Point(519, 85)
+        Me.Label11.Location = New System.Drawing.Point(370, 85)
         Me.Label11.Name = "Label11"
         Me.Label11.Size = New System.Drawing.Size(92, 24)
         Me.Label11.TabIndex = 11
@@ -187,7 +187,7 @@ Partial Class fKhaddaBets
         'txtRate
         '
         Me.txtRate.Font = New System.Drawing.Font("Verdana", 11.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.txtRate.Location = New System.Drawing.Point(519, 110)
+        Me.txtRate.Location = New System.Drawing.Point(370, 110)
         Me.txtRate.Name = "txtRate"
         Me.txtRate.Size = New System.Drawing.Size(92, 26)
         Me.txtRate.TabIndex = 12
@@ -198,7 +198,7 @@ Partial Class fKhaddaBets
         Me.Label9.BackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(20, Byte), Integer), CType(CType(40, Byte), Integer))
         Me.Label9.Font = New System.Drawing.Font("Segoe UI", 10.75!, System.Drawing.FontStyle.Bold)
         Me.Label9.ForeColor = System.Drawing.Color.White
-        Me.Label9.Location = New System.Drawing.Point(614, 85)
+        Me.Label9.Location = New System.Drawing.Point(465, 85)
         Me.Label9.Name = "Label9"
         Me.Label9.Size = New System.Drawing.Size(125, 24)
         Me.Label9.TabIndex = 13
@@ -208,7 +208,7 @@ Partial Class fKhaddaBets
         'txtAmount
         '
         Me.txtAmount.Font = New System.Drawing.Font("Verdana", 11.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.txtAmount.Location = New System.Drawing.Point(614, 110)
+        Me.txtAmount.Location = New System.Drawing.Point(465, 110)
         Me.txtAmount.Name = "txtAmount"
         Me.txtAmount.Size = New System.Drawing.Size(125, 26)
         Me.txtAmount.TabIndex = 14
@@ -219,7 +219,7 @@ Partial Class fKhaddaBets
         Me.Label10.BackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(20, Byte), Integer), CType(CType(40, Byte), Integer))
         Me.Label10.Font = New System.Drawing.Font("Segoe UI", 10.75!, System.Drawing.FontStyle.Bold)
         Me.Label10.ForeColor = System.Drawing.Color.White
-        Me.Label10.Location = New System.Drawing.Point(742, 85)
+        Me.Label10.Location = New System.Drawing.Point(593, 85)
         Me.Label10.Name = "Label10"
         Me.Label10.Size = New System.Drawing.Size(57, 24)
         Me.Label10.TabIndex = 15
@@ -229,7 +229,7 @@ Partial Class fKhaddaBets
         'txtYN
         '
         Me.txtYN.Font = New System.Drawing.Font("Verdana", 11.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.txtYN.Location = New System.Drawing.Point(742, 110)
+        Me.txtYN.Location = New System.Drawing.Point(593, 110)
         Me.txtYN.MaxLength = 1
         Me.txtYN.Name = "txtYN"
         Me.txtYN.Size = New System.Drawing.Size(57, 26)
@@ -240,7 +240,7 @@ Partial Class fKhaddaBets
         Me.lblPartyT.BackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(20, Byte), Integer), CType(CType(40, Byte), Integer))
         Me.lblPartyT.Font = New System.Drawing.Font("Segoe UI", 10.75!, System.Drawing.FontStyle.Bold)
         Me.lblPartyT.ForeColor = System.Drawing.Color.White
-        Me.lblPartyT.Location = New System.Drawing.Point(802, 85)
+        Me.lblPartyT.Location = New System.Drawing.Point(653, 85)
         Me.lblPartyT.Name = "lblPartyT"
         Me.lblPartyT.Size = New System.Drawing.Size(221, 24)
         Me.lblPartyT.TabIndex = 17
@@ -250,7 +250,7 @@ Partial Class fKhaddaBets
         'txtParty
         '
         Me.txtParty.Font = New System.Drawing.Font("Verdana", 11.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.txtParty.Location = New System.Drawing.Point(802, 110)
+        Me.txtParty.Location = New System.Drawing.Point(653, 110)
         Me.txtParty.Name = "txtParty"
         Me.txtParty.Size = New System.Drawing.Size(221, 26)
         Me.txtParty.TabIndex = 18
@@ -261,7 +261,7 @@ Partial Class fKhaddaBets
         Me.btnAdd.FlatStyle = System.Windows.Forms.FlatStyle.Flat
         Me.btnAdd.Font = New System.Drawing.Font("Segoe UI", 9.75!, System.Drawing.FontStyle.Bold)
         Me.btnAdd.ForeColor = System.Drawing.Color.White
-        Me.btnAdd.Location = New System.Drawing.Point(1027, 101)
+        Me.btnAdd.Location = New System.Drawing.Point(878, 101)
         Me.btnAdd.Name = "btnAdd"
         Me.btnAdd.Size = New System.Drawing.Size(76, 35)
         Me.btnAdd.TabIndex = 19
@@ -302,7 +302,7 @@ Partial Class fKhaddaBets
         Me.SGrid1.DefaultCellStyle.Font = New System.Drawing.Font("Verdana", 9.0!)
         Me.SGrid1.RowHeadersVisible = False
         Me.SGrid1.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
-        Me.SGrid1.Location = New System.Drawing.Point(802, 138)
+        Me.SGrid1.Location = New System.Drawing.Point(653, 138)
         Me.SGrid1.Name = "SGrid1"
         Me.SGrid1.Size = New System.Drawing.Size(221, 215)
         Me.SGrid1.TabIndex = 22

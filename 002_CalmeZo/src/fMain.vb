@@ -29,12 +29,12 @@ Public Class fMain
         m = AddMenu("&Match Reports")
         AddItem(m, "Match Ledger", Function() New fMatchLedger)
         AddItem(m, "Match Results", Function() New fMatchResults)
-        AddItem(m, "Match Summary", Function() New fMatchSummary2)
-        AddItem(m, "Khadda Summary", Function() New fKhaddaSummary)
-        AddItem(m, "Meter Summary", Function() New fMeterSummary)
-        AddItem(m, "Player Summary", Function() New fPlayerSummary2)
+        AddMatchItem(m, "Match Summary", Function(ID) New fMatchSummary2 With {.MatchID = ID})
+        AddMatchItem(m, "Khadda Summary", Function(ID) New fKhaddaSummary With {.MatchID = ID})
+        AddMatchItem(m, "Meter Summary", Function(ID) New fMeterSummary With {.MatchID = ID})
+        AddMatchItem(m, "Player Summary", Function(ID) New fPlayerSummary2 With {.MatchID = ID})
         AddItem(m, "Cup Summary", Function() New fCupSummary)
-        AddItem(m, "Cup Party Summary", Function() New fCupPSummary)
+        AddMatchItem(m, "Cup Party Summary", Function(ID) New fCupPSummary With {.CupID = ID}, True)
         AddItem(m, "Bets Modify Report", Function() New fBetsModifyReport)
         AddItem(m, "Ground Report", Function() New fGroundReport)
         AddItem(m, "Patti Detail", Function() New fPattiDetail)
@@ -97,9 +97,22 @@ Public Class fMain
     Private Sub AddItem(ByVal Menu As ToolStripMenuItem, ByVal Text As String, ByVal MakeForm As Func(Of Form))
         AddItem(Menu, Text, Sub()
                                 Dim F As Form = MakeForm()
+                                If F Is Nothing Then Exit Sub
                                 F.MdiParent = Me
                                 F.Show()
                             End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' A screen of one match, or of one cup, gets it picked through fSelectMatch first.
+    ''' </summary>
+    Private Sub AddMatchItem(ByVal Menu As ToolStripMenuItem, ByVal Text As String, ByVal MakeForm As Func(Of Integer, Form), Optional ByVal CupMode As Boolean = False)
+        AddItem(Menu, Text, Function()
+                                Dim S As New fSelectMatch With {.CupMode = CupMode}
+                                If S.ShowDialog(Me) <> DialogResult.OK Then Return Nothing
+                                S.Close()
+                                Return MakeForm(If(CupMode, S.CupID, S.MatchID))
+                            End Function)
     End Sub
 
     ''' <summary>

@@ -41,7 +41,7 @@ Partial Class fPartyLedger
         Me.uba1.BackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(20, Byte), Integer), CType(CType(40, Byte), Integer))
         Me.uba1.Location = New System.Drawing.Point(12, 11)
         Me.uba1.Name = "uba1"
-        Me.uba1.Size = New System.Drawing.Size(645, 42)
+        Me.uba1.Size = New System.Drawing.Size(1044, 42)
         Me.uba1.TabIndex = 0
         '
         'lblFromDttxt
@@ -51,7 +51,7 @@ Partial Class fPartyLedger
         Me.lblFromDttxt.BackColor = System.Drawing.Color.FromArgb(CType(CType(5, Byte), Integer), CType(CType(146, Byte), Integer), CType(CType(5, Byte), Integer))
         Me.lblFromDttxt.ForeColor = System.Drawing.Color.White
         Me.lblFromDttxt.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.lblFromDttxt.Location = New System.Drawing.Point(664, 13)
+        Me.lblFromDttxt.Location = New System.Drawing.Point(664, 58)
         Me.lblFromDttxt.Name = "lblFromDttxt"
         Me.lblFromDttxt.Size = New System.Drawing.Size(128, 18)
         Me.lblFromDttxt.TabIndex = 1
@@ -64,7 +64,7 @@ Partial Class fPartyLedger
         Me.lblFromDt.BackColor = System.Drawing.Color.White
         Me.lblFromDt.ForeColor = System.Drawing.Color.Black
         Me.lblFromDt.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.lblFromDt.Location = New System.Drawing.Point(664, 33)
+        Me.lblFromDt.Location = New System.Drawing.Point(664, 78)
         Me.lblFromDt.Name = "lblFromDt"
         Me.lblFromDt.Size = New System.Drawing.Size(128, 18)
         Me.lblFromDt.TabIndex = 2
@@ -76,7 +76,7 @@ Partial Class fPartyLedger
         Me.lblToDttxt.BackColor = System.Drawing.Color.FromArgb(CType(CType(5, Byte), Integer), CType(CType(146, Byte), Integer), CType(CType(5, Byte), Integer))
         Me.lblToDttxt.ForeColor = System.Drawing.Color.White
         Me.lblToDttxt.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.lblToDttxt.Location = New System.Drawing.Point(796, 13)
+        Me.lblToDttxt.Location = New System.Drawing.Point(796, 58)
         Me.lblToDttxt.Name = "lblToDttxt"
         Me.lblToDttxt.Size = New System.Drawing.Size(128, 18)
         Me.lblToDttxt.TabIndex = 3
@@ -89,7 +89,7 @@ Partial Class fPartyLedger
         Me.lblToDt.BackColor = System.Drawing.Color.White
         Me.lblToDt.ForeColor = System.Drawing.Color.Black
         Me.lblToDt.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.lblToDt.Location = New System.Drawing.Point(796, 33)
+        Me.lblToDt.Location = New System.Drawing.Point(796, 78)
         Me.lblToDt.Name = "lblToDt"
         Me.lblToDt.Size = New System.Drawing.Size(128, 18)
         Me.lblToDt.TabIndex = 4
@@ -101,7 +101,7 @@ Partial Class fPartyLedger
         Me.lblTotalName.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(215, Byte), Integer), CType(CType(0, Byte), Integer))
         Me.lblTotalName.ForeColor = System.Drawing.Color.White
         Me.lblTotalName.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.lblTotalName.Location = New System.Drawing.Point(928, 13)
+        Me.lblTotalName.Location = New System.Drawing.Point(928, 58)
         Me.lblTotalName.Name = "lblTotalName"
         Me.lblTotalName.Size = New System.Drawing.Size(128, 18)
         Me.lblTotalName.TabIndex = 5
@@ -114,7 +114,7 @@ Partial Class fPartyLedger
         Me.lblTotal.BackColor = System.Drawing.Color.White
         Me.lblTotal.ForeColor = System.Drawing.Color.Black
         Me.lblTotal.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.lblTotal.Location = New System.Drawing.Point(928, 33)
+        Me.lblTotal.Location = New System.Drawing.Point(928, 78)
         Me.lblTotal.Name = "lblTotal"
         Me.lblTotal.Size = New System.Drawing.Size(128, 18)
         Me.lblTotal.TabIndex = 6
@@ -123,7 +123,7 @@ Partial Class fPartyLedger
         'lblParty
         '
         Me.lblParty.Font = New System.Drawing.Font("Verdana", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.lblParty.Location = New System.Drawing.Point(12, 58)
+        Me.lblParty.Location = New System.Drawing.Point(12, 68)
         Me.lblParty.Name = "lblParty"
         Me.lblParty.Size = New System.Drawing.Size(640, 18)
         Me.lblParty.TabIndex = 7
@@ -133,7 +133,7 @@ Partial Class fPartyLedger
         Me.Label22.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.Label22.Font = New System.Drawing.Font("Calibri", 11.25!, System.Drawing.FontStyle.Bold)
         Me.Label22.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
-        Me.Label22.Location = New System.Drawing.Point(12, 80)
+        Me.Label22.Location = New System.Drawing.Point(12, 100)
         Me.Label22.Name = "Label22"
         Me.Label22.Size = New System.Drawing.Size(1044, 4)
         Me.Label22.TabIndex = 8
@@ -149,9 +149,9 @@ Partial Class fPartyLedger
         Me.Grid.EditMode = System.Windows.Forms.DataGridViewEditMode.EditProgrammatically
         Me.Grid.RowHeadersVisible = False
         Me.Grid.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
-        Me.Grid.Location = New System.Drawing.Point(12, 88)
+        Me.Grid.Location = New System.Drawing.Point(12, 108)
         Me.Grid.Name = "Grid"
-        Me.Grid.Size = New System.Drawing.Size(1044, 535)
+        Me.Grid.Size = New System.Drawing.Size(1044, 515)
         Me.Grid.TabIndex = 9
         '
         'fPartyLedger

@@ -96,7 +96,7 @@ Public Class OutsideTests
     Private Function OpenSchedule() As fSchedule
         TestDb.Start()
         PortalServer.Start()
-        Dim f As New fSchedule
+        Dim f As New fSchedule With {.MdiParent = MasterTests.Main()}
         f.Show()
         For i As Integer = 1 To 50
             Application.DoEvents()

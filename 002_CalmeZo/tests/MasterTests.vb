@@ -1,0 +1,99 @@
+''' <summary>
+''' The party, partner and match masters through CMaster2's buttons, as a user works them.
+''' </summary>
+<Collection("db")>
+Public Class MasterTests
+    <Fact>
+    Public Sub PartyMasterSavesAPartyAndReloadsThePartyPickers()
+        TestDb.Start()
+        Dim Name As String = "PARTY " & NewID(), Count As Integer = mMain.PChCount
+        Dim F As New fParty With {.TypeID = eTypes.Party, .MdiParent = Main()}
+        F.Show()
+        F.uba1("New").PerformClick()
+        F.txtParty.Text = Name
+        FindComboItemData(F.cmbGroup, 101)
+        F.txtLimit.Text = "5000"
+        F.txtMComm.Text = "1.5"
+        F.uba1("Save").PerformClick()
+        Dim ID As Integer = TestDb.Scalar("SELECT PARTYID FROM PARTYMASTER WHERE TYPEID=1 AND STATUS='R' AND GROUPID=101 AND PARTY='" & Name & "'")
+        Using P As New CParty(ID)
+            Assert.Equal(5000D, P.Limit)
+            Assert.Equal(1.5D, P.dRow("M_Comm"))
+            Assert.Equal(100D, P.dRow("M_Per"))
+        End Using
+        Assert.Equal(Count + 1, mMain.PChCount)
+    End Sub
+
+    <Fact>
+    Public Sub PartnerMasterSavesAPartnerWithItsShare()
+        TestDb.Start()
+        Dim Name As String = "PARTNER " & NewID()
+        Dim F As New fParty With {.TypeID = eTypes.Partner, .MdiParent = Main()}
+        F.Show()
+        F.uba1("New").PerformClick()
+        F.txtParty.Text = Name
+        F.txtProfitRate.Text = "40"
+        F.txtStartDate.Text = "01/04/2024"
+        F.uba1("Save").PerformClick()
+        Assert.Equal(40D, TestDb.Scalar("SELECT PROFIT_RATE FROM PARTYMASTER WHERE TYPEID=2 AND START_DATE='2024-04-01' AND PARTY='" & Name & "'"))
+    End Sub
+
+    <Fact>
+    Public Sub MatchMasterSavesAnUndeclaredMatchWithItsCounterRow()
+        TestDb.Start()
+        Dim T1 As Integer = NewID(), T2 As Integer = NewID()
+        Exec("INSERT INTO TEAMMASTER (TEAMID,TEAMNAME,GROUPID) VALUES (@p0,@p1,102)", T1, "HOME" & T1)
+        Exec("INSERT INTO TEAMMASTER (TEAMID,TEAMNAME,GROUPID) VALUES (@p0,@p1,102)", T2, "AWAY" & T2)
+        Dim F As New fMatch With {.MdiParent = Main()}
+        F.Show()
+        F.uba1("New").PerformClick()
+        FindComboItemData(F.cmbTeam1, T1)
+        FindComboItemData(F.cmbTeam2, T2)
+        F.cmbMatchType.SelectedIndex = 1
+        F.txtGround.Text = "EDEN GARDENS"
+        F.txtDate.Text = "20/12/2024"
+        F.uba1("Save").PerformClick()
+        Dim ID As Integer = TestDb.Scalar("SELECT MATCHID FROM MATCHMAIN WHERE TEAM1=" & T1)
+        Using M As New CMatch(ID)
+            Assert.False(M.Declared)
+            Assert.Equal("Twenty-20", M.MatchType)
+            Assert.Equal(#12/20/2024#, M.MatchDate)
+            Assert.Equal("EDEN GARDENS", M.dRow("Ground"))
+        End Using
+        Assert.Equal(1, TestDb.Scalar("SELECT COUNT(*) FROM MCOUNTER WHERE TID=" & ID & " AND TDATE='2024-12-20'"))
+    End Sub
+
+    ''' <summary>
+    ''' The main window: a screen is made its child before Show, as fMain's menu does.
+    ''' </summary>
+    Friend Shared Function Main() As Form
+        Return Global.CalmeZo.My.MyProject.Forms.fMain
+    End Function
+
+    Friend Shared Function NewID() As Integer
+        Return mMain.GetUniqueID(mMain.Conn, Nothing, "UniqueID")
+    End Function
+
+    Friend Shared Sub Exec(ByVal Sql As String, ByVal ParamArray Values() As Object)
+        Using Cmd As New FbCommand(Sql, mMain.Conn)
+            For i As Integer = 0 To Values.Length - 1
+                Cmd.Parameters.AddWithValue("@p" & i, Values(i))
+            Next
+            Cmd.ExecuteNonQuery()
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Answers each modal dialog (fSearch, fInputEMail, message boxes) that opens while in use.
+    ''' </summary>
+    Friend Shared Function Answering(ByVal Answer As Action(Of Form)) As IDisposable
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               For Each d As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                   If d.Modal Then Answer(d)
+                               Next
+                           End Sub
+        t.Start()
+        Return t
+    End Function
+End Class
