@@ -27,6 +27,22 @@ Public Class OutsideTests
     End Sub
 
     <Fact>
+    Public Sub ExportToExcelWritesTheCellsOfTheReport()
+        Dim f As fSchedule = OpenSchedule()
+        Dim ex As New CExport With {.Title = "Schedule"}
+        ex.Grid = f.Grid
+        Dim Cell As String = CStr(f.Grid.Rows(1).Cells(0).Value)
+        Dim since As Date = Now.AddSeconds(-1)
+        ' Not e-mailed: the workbook is left to the user, which the stand-in saves as BookN.xls.
+        Using MasterTests.Answering(Sub(d) d.Close())
+            ex.ExportToExcel()
+        End Using
+        f.Close()
+        Dim xls As String = Directory.GetFiles(Path.GetTempPath(), "Book*.xls").Single(Function(x) File.GetLastWriteTime(x) >= since)
+        Assert.Contains(Cell, File.ReadAllText(xls))
+    End Sub
+
+    <Fact>
     Public Sub PreviewOfAReportOpensItsWindow()
         Dim f As fSchedule = OpenSchedule()
         Dim seen As List(Of String) = Answered(Sub() f.uba1("Preview").PerformClick())
