@@ -37,7 +37,11 @@ Public Class fMain
         AddMatchItem(m, "Cup Party Summary", Function(ID) New fCupPSummary With {.CupID = ID}, True)
         AddItem(m, "Bets Modify Report", Function() New fBetsModifyReport)
         AddItem(m, "Ground Report", Function() New fGroundReport)
-        AddItem(m, "Patti Detail", Function() New fPattiDetail)
+        AddItem(m, "Patti Detail", Function()
+                                       Dim S As New fSearch
+                                       If Not S.ShowSearch(fSearch.SearchTypes.Parties) Then Return Nothing
+                                       Return New fPattiDetail With {.PartyID = S.SelID}
+                                   End Function)
         AddItem(m, "Patti Detail 2", Function() New fPattiDetail2)
         AddItem(m, "Schedule", Function() New fSchedule)
 
