@@ -26,10 +26,8 @@ Public Class fCupBets
         FI = New CFormInfo(Me.Text, Me)
         SetFormColors(Me)
 
-        m_SGrid = New CSearchGrid(txtParty, SGrid1)
-        m_SGrid.GMode = CSearchGrid.enGMode.PartyMaster
         ' The same party list as match entry: parties of type 1 that are not stopped or hidden.
-        m_SGrid.FillFromQry("Select Party,PartyID from Partymaster Where TypeID=1 and (Status not in ('S','H') or Status is null) Order by Party")
+        m_SGrid = NewPartySearch(txtParty, SGrid1)
     End Sub
 
     Private Sub fCupBets_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
