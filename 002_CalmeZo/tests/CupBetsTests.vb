@@ -7,14 +7,6 @@ Imports System.Reflection
 Public Class CupBetsTests
     Private Const Flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
 
-    Private Shared Sub Run(ByVal Sql As String)
-        mProc2.ExecuteImmediate(mMain.Conn, Sql, Nothing)
-    End Sub
-
-    Private Shared Function NewID() As Integer
-        Return mMain.GetUniqueID(mMain.Conn, Nothing, "UniqueID")
-    End Function
-
     ''' <summary>
     ''' A cup of 10/01/2024 with teams A, B and C, and two parties; the second gets 2% commission
     ''' on losses.

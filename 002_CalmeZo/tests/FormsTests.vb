@@ -130,15 +130,4 @@ Public Class FormsTests
         F.GetType().GetMethod(Name, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, Args)
     End Sub
 
-    Private Shared Function NewID() As Integer
-        Return MasterTests.NewID()
-    End Function
-
-    Private Shared Sub Exec(ByVal Sql As String, ByVal ParamArray Values() As Object)
-        MasterTests.Exec(Sql, Values)
-    End Sub
-
-    Private Shared Function Answering(ByVal Answer As Action(Of Form)) As IDisposable
-        Return MasterTests.Answering(Answer)
-    End Function
 End Class

@@ -70,30 +70,4 @@ Public Class MasterTests
         Return Global.CalmeZo.My.MyProject.Forms.fMain
     End Function
 
-    Friend Shared Function NewID() As Integer
-        Return mMain.GetUniqueID(mMain.Conn, Nothing, "UniqueID")
-    End Function
-
-    Friend Shared Sub Exec(ByVal Sql As String, ByVal ParamArray Values() As Object)
-        Using Cmd As New FbCommand(Sql, mMain.Conn)
-            For i As Integer = 0 To Values.Length - 1
-                Cmd.Parameters.AddWithValue("@p" & i, Values(i))
-            Next
-            Cmd.ExecuteNonQuery()
-        End Using
-    End Sub
-
-    ''' <summary>
-    ''' Answers each modal dialog (fSearch, fInputEMail, message boxes) that opens while in use.
-    ''' </summary>
-    Friend Shared Function Answering(ByVal Answer As Action(Of Form)) As IDisposable
-        Dim t As New Timer With {.Interval = 100}
-        AddHandler t.Tick, Sub()
-                               For Each d As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                   If d.Modal Then Answer(d)
-                               Next
-                           End Sub
-        t.Start()
-        Return t
-    End Function
 End Class

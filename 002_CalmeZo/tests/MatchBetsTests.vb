@@ -122,20 +122,6 @@ Public Class MatchBetsTests
         Return GetType(fMatchBets).GetMethod(Name, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, Args)
     End Function
 
-    ''' <summary>
-    ''' Answers every modal window (message box, fMDeclare) that opens until disposed.
-    ''' </summary>
-    Private Function Answering(ByVal Answer As Action(Of Form)) As IDisposable
-        Dim t As New Timer With {.Interval = 100}
-        AddHandler t.Tick, Sub()
-                               For Each d As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                   If d.Modal Then Answer(d)
-                               Next
-                           End Sub
-        t.Start()
-        Return t
-    End Function
-
     Private Function PartySum(ByVal PartyID As Integer, ByVal Col As String) As Decimal
         Return CDec(TestDb.Scalar("SELECT SUM(" & Col & ") FROM MATCHTRANS WHERE PARTYID=" & PartyID))
     End Function
@@ -144,16 +130,4 @@ Public Class MatchBetsTests
         Return CDec(TestDb.Scalar("SELECT SUM(D.AMT) FROM ACTRANSDETAIL D INNER JOIN ACTRANSMASTER T ON D.TRANSID=T.TRANSID WHERE D.PARTYID=" & PartyID & " AND T.MATCHID=" & MatchID))
     End Function
 
-    Private Shared Function NewID() As Integer
-        Return mMain.GetUniqueID(mMain.Conn, Nothing, "UniqueID")
-    End Function
-
-    Private Shared Sub Exec(ByVal Sql As String, ByVal ParamArray Values() As Object)
-        Using Cmd As New FbCommand(Sql, mMain.Conn)
-            For i As Integer = 0 To Values.Length - 1
-                Cmd.Parameters.AddWithValue("@p" & i, Values(i))
-            Next
-            Cmd.ExecuteNonQuery()
-        End Using
-    End Sub
 End Class

@@ -34,7 +34,7 @@ Public Class OutsideTests
         Dim Cell As String = CStr(f.Grid.Rows(1).Cells(0).Value)
         Dim since As Date = Now.AddSeconds(-1)
         ' Not e-mailed: the workbook is left to the user, which the stand-in saves as BookN.xls.
-        Using MasterTests.Answering(Sub(d) d.Close())
+        Using Answering(Sub(d) d.Close())
             ex.ExportToExcel()
         End Using
         f.Close()
@@ -137,7 +137,7 @@ Public Class OutsideTests
     Private Function Answered(ByVal Action As Action) As List(Of String)
         Dim seen As New List(Of String)
         Dim ticks As New Dictionary(Of Form, Integer)
-        Using MasterTests.Answering(Sub(d)
+        Using Answering(Sub(d)
                                         ticks(d) = If(ticks.ContainsKey(d), ticks(d), 0) + 1
                                         If ticks(d) <> 10 Then Exit Sub
                                         Dim text As Reflection.FieldInfo = d.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)

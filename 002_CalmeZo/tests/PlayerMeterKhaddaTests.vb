@@ -26,31 +26,6 @@ Public Class PlayerMeterKhaddaTests
         MT = New fMatchTrans With {.MatchID = MatchID, .TeamID1 = T1, .TeamID2 = T2, .TeamName1 = "PT1", .TeamName2 = "PT2"}
     End Sub
 
-    Private Shared Sub Run(ByVal Sql As String)
-        mProc2.ExecuteImmediate(mMain.Conn, Sql, Nothing)
-    End Sub
-
-    Private Shared Function NewID() As Integer
-        Return mMain.GetUniqueID(mMain.Conn, Nothing, "UniqueID")
-    End Function
-
-    ''' <summary>
-    ''' Runs Act once on the next visible form of that class name, e.g. a dialog the code waits on.
-    ''' </summary>
-    Private Shared Sub OnDialog(ByVal TypeName As String, ByVal Act As Action(Of Form))
-        Dim t As New Timer With {.Interval = 100}
-        AddHandler t.Tick, Sub()
-                               For Each o As Form In Application.OpenForms.Cast(Of Form).ToList
-                                   If o.GetType.Name = TypeName AndAlso o.Visible Then
-                                       t.Stop()
-                                       Act(o)
-                                       Exit For
-                                   End If
-                               Next
-                           End Sub
-        t.Start()
-    End Sub
-
     Private Shared Sub Yes()
         OnDialog("MessageBoxForm", Sub(o) o.DialogResult = DialogResult.Yes)
     End Sub

@@ -8,32 +8,6 @@ Imports System.Reflection
 Public Class SessionBetsTests
     Private Const Flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
 
-    Private Shared Sub Run(ByVal Sql As String)
-        mProc2.ExecuteImmediate(mMain.Conn, Sql, Nothing)
-    End Sub
-
-    Private Shared Function NewID() As Integer
-        Return mMain.GetUniqueID(mMain.Conn, Nothing, "UniqueID")
-    End Function
-
-    ''' <summary>
-    ''' Runs Act once on the next form of that class name to open, e.g. a modal dialog that the code
-    ''' under test waits on.
-    ''' </summary>
-    Private Shared Sub OnDialog(ByVal TypeName As String, ByVal Act As Action(Of Form))
-        Dim t As New Timer With {.Interval = 100}
-        AddHandler t.Tick, Sub()
-                               For Each o As Form In Application.OpenForms.Cast(Of Form).ToList
-                                   If o.GetType.Name = TypeName AndAlso o.Visible Then
-                                       t.Stop()
-                                       Act(o)
-                                       Exit For
-                                   End If
-                               Next
-                           End Sub
-        t.Start()
-    End Sub
-
     ''' <summary>
     ''' Answers the next message box, and gives back its text (Mono keeps it in msgbox_text).
     ''' </summary>

@@ -4,14 +4,6 @@
 ''' </summary>
 <Collection("db")>
 Public Class SlipsTests
-    Private Shared Sub Run(ByVal Sql As String)
-        mProc2.ExecuteImmediate(mMain.Conn, Sql, Nothing)
-    End Sub
-
-    Private Shared Function NewID() As Integer
-        Return mMain.GetUniqueID(mMain.Conn, Nothing, "UniqueID")
-    End Function
-
     <Fact>
     Public Sub LimitKeepsEqualTotalsAndCupSummaryJoinsItsOwnCup()
         TestDb.Start()

@@ -19,7 +19,7 @@ Public Class StartTests
         Dim Handler As Threading.ThreadExceptionEventHandler = Sub(s, e) Errors.Add(e.Exception.ToString)
         AddHandler Application.ThreadException, Handler
         Dim Before As Integer = Main.MdiChildren.Length
-        Using MasterTests.Answering(Sub(d) d.Close())
+        Using Answering(Sub(d) d.Close())
             For Each Menu As ToolStripMenuItem In Main.MenuStrip1.Items
                 For Each Item As ToolStripItem In Menu.DropDownItems
                     ' Removing old data deletes what other tests use, migrating has its own test; the ground report closes itself
