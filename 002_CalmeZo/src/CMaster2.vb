@@ -104,8 +104,8 @@ Public Class CMaster2
             MsgBox("Error: CurID found 0. Can't save", MsgBoxStyle.Critical)
             Return False
         End If
-        ' The transaction starts before the read so that SaveValues and AfterSave handlers can use
-        ' Trn for their own work in the same transaction.
+        ' The transaction starts before the read so that SaveValues handlers can use Trn for their
+        ' own work in the same transaction (AfterSave is raised after the commit).
         m_Trn = Conn.BeginTransaction
         Cmd.Connection = Conn
         Cmd.CommandText = "Select * from " & m_Table & " where " & m_IDField & "=" & m_CurID
@@ -473,7 +473,9 @@ lblMod:
                 Return False
             End Try
             m_RTable.Rows.RemoveAt(m_CurRow)
-            If HasRGrid Then m_RGrid.Rows.RemoveAt(m_CurRow)
+            ' Mono moves the current cell to the next row before it removes this one, and CellEnter
+            ' would take that row's old index, one past its place in m_RTable.
+            If HasRGrid Then m_RGrid.CurrentCell = Nothing : m_RGrid.Rows.RemoveAt(m_CurRow)
             m_RScroll.Maximum = m_RTable.Rows.Count
 
             ' After the last row is deleted, the position moves back one. With no rows left it

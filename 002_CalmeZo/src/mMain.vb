@@ -135,8 +135,12 @@ Public Module mMain
         F.ShowIcon = False
     End Sub
 
+    ''' <summary>
+    ''' A committed transaction (CMaster2's AfterSave) has no connection: the delete then runs on
+    ''' Conn, where the client commits it on its own, as the other AfterSave statements are.
+    ''' </summary>
     Public Sub DeleteRecords(ByVal Table As String, ByVal Where As String, ByVal Trn As FbTransaction)
-        ExecuteImmediate(If(Trn Is Nothing, Conn, Trn.Connection), "DELETE FROM " & Table & " WHERE " & Where, Trn)
+        ExecuteImmediate(If(Trn?.Connection, Conn), "DELETE FROM " & Table & " WHERE " & Where, Trn)
     End Sub
 
     Public Function GetUniqueID(ByVal Cn As FbConnection, ByVal Trn As FbTransaction, ByVal Generator As String) As Integer

@@ -1,5 +1,6 @@
 ''' <summary>
-''' The party, partner and match masters through CMaster2's buttons, as a user works them.
+''' The party, partner, match and group masters and the voucher through CMaster2's buttons, as a
+''' user works them.
 ''' </summary>
 <Collection("db")>
 Public Class MasterTests
@@ -61,6 +62,43 @@ Public Class MasterTests
             Assert.Equal("EDEN GARDENS", M.dRow("Ground"))
         End Using
         Assert.Equal(1, TestDb.Scalar("SELECT COUNT(*) FROM MCOUNTER WHERE TID=" & ID & " AND TDATE='2024-12-20'"))
+    End Sub
+
+    <Fact>
+    Public Sub VoucherSavesItsLedgerRowAndThePartyBalance()
+        TestDb.Start()
+        Dim P As Integer = NewID()
+        Exec("INSERT INTO PARTYMASTER (PARTYID,PARTY,TYPEID,GROUPID,STATUS) VALUES (@p0,@p1,1,101,'R')", P, "VPARTY " & P)
+        Dim F As New fVoucher With {.MdiParent = Main()}
+        F.Show()
+        F.uba1("New").PerformClick()
+        F.txtParty.Text = "VPARTY " & P
+        GetType(fVoucher).GetField("m_PartyID", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(F, P)
+        F.txtNarration.Text = "PAID"
+        F.txtDebit.Text = "1000"
+        F.uba1("Save").PerformClick()
+        Assert.Equal(1000D, TestDb.Scalar("SELECT SUM(AMT) FROM ACTRANSDETAIL WHERE PARTYID=" & P))
+        Using Party As New CParty(P)
+            Assert.Equal(1000D, Party.Balance)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DeletingAMiddleRecordShowsANeighbour()
+        TestDb.Start()
+        Dim N As String = "GROUP " & NewID()
+        For Each S As String In {" A", " B", " C"}
+            Exec("INSERT INTO GROUPMASTER (GROUPID,GROUPNAME,GROUPTYPE) VALUES (@p0,@p1,1)", NewID(), N & S)
+        Next
+        Dim F As New fGroup With {.GroupType = 1, .MdiParent = Main()}
+        F.Show()
+        F.RGrid.CurrentCell = F.RGrid.Rows.Cast(Of DataGridViewRow).First(Function(R) R.Cells(0).Value = N & " B").Cells(0)
+        Using Answering(Sub(d) d.DialogResult = DialogResult.Yes)
+            F.uba1("Delete").PerformClick()
+        End Using
+        Assert.Equal(0, TestDb.Scalar("SELECT COUNT(*) FROM GROUPMASTER WHERE GROUPNAME='" & N & " B'"))
+        Assert.Equal(N & " C", F.txtGroup.Text)
+        Assert.Equal(N & " C", F.RGrid.CurrentCell.Value)
     End Sub
 
     ''' <summary>
