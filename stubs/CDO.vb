@@ -73,7 +73,8 @@ Namespace Global.CDO
                 AddAddresses(mail.CC, CC)
                 AddAddresses(mail.Bcc, BCC)
                 mail.Subject = Subject
-                mail.Body = TextBody
+                ' CDO sends a message with no TextBody with an empty body.
+                mail.Body = If(TextBody, "")
                 For Each a As Attachment In mAttachments
                     mail.Attachments.Add(a)
                 Next

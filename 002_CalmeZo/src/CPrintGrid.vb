@@ -83,6 +83,7 @@ Public Class CPrintGrid
         End If
         m_Grid = g
         m_PDoc = New PrintDocument
+        m_PDoc.DocumentName = GetVarValue("Title")
         m_PDlg = New PrintPreviewDialog
         m_Font = New Font(FontName, FontSize, FontStyle.Regular, GraphicsUnit.Point)
         m_Brush = Brushes.Black
@@ -558,6 +559,12 @@ Public Class CPrintGrid
                 m_G.DrawString(data, tF, m_Brush, m_LeftMargin + o.X, StartY + o.Y, f)
             Else
                 Dim tR As New RectangleF(m_LeftMargin + o.X, StartY + o.Y, tw, th)
+                ' Mono's printer Graphics (not its preview) places text in points while it draws lines
+                ' in hundredths of an inch, and clips the text at the rectangle taken the other way.
+                If Type.GetType("Mono.Runtime") IsNot Nothing AndAlso Not m_PDoc.PrintController.IsPreview Then
+                    tR = New RectangleF(tR.X * 0.72F, tR.Y * 0.72F, tR.Width * 0.72F, th)
+                    f.FormatFlags = StringFormatFlags.NoClip
+                End If
                 m_G.DrawString(data, tF, m_Brush, tR, f)
             End If
         End If

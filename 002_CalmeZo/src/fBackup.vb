@@ -49,17 +49,7 @@ Public Class fBackup
                 lblStatus.Text = "Backup complete ... Sending e-mail"
                 uba1.Item("Backup").Enabled = False
                 uba1.Item("Backup").Enabled = False
-                Dim cm As New CEMailCDO
-                cm.NoMsg = True
-                cm.EMailTo = txtEMail.Text
-                If String.IsNullOrEmpty(mRegInfo.Company) Then
-                    cm.Subject = "Demo : " & Now.ToString("dd-MMM-yy hh:mm tt")
-                Else
-                    cm.Subject = "(" & mRegInfo.Company & ")(BACKUP) : " & Now.ToString("dd-MMM-yy hh:mm tt")
-                End If
-                If Not String.IsNullOrEmpty(CompCode) Then cm.Subject &= " - Code : " & CompCode
-                cm.AttachmentFile = BackupFile
-                If cm.SendMail Then
+                If MailBackup(txtEMail.Text, BackupFile) Then
                     bSuccess = True
                 Else
                     MsgBox("Can't send mail", MsgBoxStyle.Exclamation)
@@ -68,7 +58,6 @@ Public Class fBackup
                     ' completion message.
                     Me.Close()
                 End If
-                cm = Nothing
             End If
         Else
             MsgBox("Backup not complete.", MsgBoxStyle.Exclamation)
@@ -84,6 +73,23 @@ Public Class fBackup
         lblStatus.Visible = False
         lblSize.Visible = False
     End Sub
+
+    ''' <summary>
+    ''' Mails the backup file with no message boxes; fMain.AutoBackupGMail sends through here too.
+    ''' </summary>
+    Public Shared Function MailBackup(ByVal EMailTo As String, ByVal BackupFile As String) As Boolean
+        Dim cm As New CEMailCDO
+        cm.NoMsg = True
+        cm.EMailTo = EMailTo
+        If String.IsNullOrEmpty(mRegInfo.Company) Then
+            cm.Subject = "Demo : " & Now.ToString("dd-MMM-yy hh:mm tt")
+        Else
+            cm.Subject = "(" & mRegInfo.Company & ")(BACKUP) : " & Now.ToString("dd-MMM-yy hh:mm tt")
+        End If
+        If Not String.IsNullOrEmpty(CompCode) Then cm.Subject &= " - Code : " & CompCode
+        cm.AttachmentFile = BackupFile
+        Return cm.SendMail
+    End Function
 
     Private Sub fBackup_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.Escape Then

@@ -120,7 +120,7 @@ Public Class fMain
     End Sub
 
     ''' <summary>
-    ''' The backup through CBackup, mailed to the address that fBackup keeps, as fBackup does.
+    ''' The backup through CBackup, mailed to the address that fBackup keeps, through fBackup.MailBackup.
     ''' </summary>
     Public Sub AutoBackupGMail()
         Dim sTo As String = mMain.Cfg.Item("EMail-SendTo")
@@ -128,13 +128,7 @@ Public Class fMain
         Dim oBack As New CBackup
         oBack.ShowWait = False
         oBack.AutoBackup(True, 0)
-        If Not oBack.BackupComplete Then Exit Sub
-        Dim cm As New CEMailCDO
-        cm.NoMsg = True
-        cm.EMailTo = sTo
-        cm.Subject = "(" & mRegInfo.Company & ")(BACKUP) : " & Now.ToString("dd-MMM-yy hh:mm tt")
-        cm.AttachmentFile = oBack.BackupFile
-        cm.SendMail()
+        If oBack.BackupComplete Then fBackup.MailBackup(sTo, oBack.BackupFile)
     End Sub
 
     Private m_Downloads As fDownloads

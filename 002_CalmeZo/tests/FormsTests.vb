@@ -114,13 +114,13 @@ Public Class FormsTests
         Assert.Equal("Party Ledger (April)", X.Subject)
     End Sub
 
-    Private Shared Function NewParty(ByVal Name As String) As Integer
+    Friend Shared Function NewParty(ByVal Name As String) As Integer
         Dim ID As Integer = NewID()
         Exec("INSERT INTO PARTYMASTER (PARTYID,PARTY,TYPEID,GROUPID,STATUS,M_PER,M_COMM) VALUES (@p0,@p1,1,101,'R',100,0)", ID, Name)
         Return ID
     End Function
 
-    Private Shared Sub Voucher(ByVal PartyID As Integer, ByVal D As Date, ByVal Amt As Decimal, ByVal Narration As String)
+    Friend Shared Sub Voucher(ByVal PartyID As Integer, ByVal D As Date, ByVal Amt As Decimal, ByVal Narration As String)
         Dim T As Integer = NewID()
         Exec("INSERT INTO ACTRANSMASTER (TRANSID,TRANSDATE,BOOK,TRANSSRC) VALUES (@p0,@p1,'J',1)", T, D)
         Exec("INSERT INTO ACTRANSDETAIL (TRANSID,SUBID,SRNO,PARTYID,NARRATION,AMT) VALUES (@p0,1,1,@p1,@p2,@p3)", T, PartyID, Narration, Amt)

@@ -9,9 +9,13 @@ Imports System.Text
 Public Class OutsideTests
     <Fact>
     Public Sub PrintOfAReportWritesAPdf()
+        TestDb.Start()
+        Dim Name As String = "PRINT " & NewID()
+        FormsTests.Voucher(FormsTests.NewParty(Name), #4/1/2024#, 1234.5, "PRINT")
         Dim dir As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
         Dim since As Date = Now.AddSeconds(-1)
-        Dim f As fSchedule = OpenSchedule()
+        Dim f As New fPartyBalances With {.TypeID = eTypes.Party, .MdiParent = MasterTests.Main()}
+        f.Show()
         Dim seen As List(Of String) = Answered(Sub() f.uba1("Print").PerformClick())
         f.Close()
         Assert.Single(seen)
@@ -23,7 +27,20 @@ Public Class OutsideTests
         Next
         Assert.NotNull(pdf)
         Threading.Thread.Sleep(500)
-        Assert.StartsWith("%PDF", File.ReadAllText(pdf))
+        Dim p As Process = Process.Start(New ProcessStartInfo("pdftotext", "-layout """ & pdf & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        ' The party's row: its name, then its balance in the next column.
+        Assert.Matches(Name & " +" & FmtBal(1234.5), p.StandardOutput.ReadToEnd())
+    End Sub
+
+    <Fact>
+    Public Sub MailWithAnAttachmentAndNoTextIsSent()
+        Dim file As String = Path.GetTempFileName(), Subject As String = "Backup " & Guid.NewGuid().ToString()
+        IO.File.WriteAllText(file, "the backup")
+        Dim cm As New CEMailCDO With {.NoMsg = True, .EMailTo = "book@example.com", .Subject = Subject, .AttachmentFile = file}
+        Assert.True(cm.SendMail())
+        Dim folder As String = Configuration.ConfigurationManager.AppSettings("MailPickupFolder")
+        Dim eml As String = Directory.GetFiles(folder, "*.eml").Select(Function(x) IO.File.ReadAllText(x)).Single(Function(x) x.Contains(Subject))
+        Assert.Contains(Convert.ToBase64String(Encoding.ASCII.GetBytes("the backup")), eml)
     End Sub
 
     <Fact>
