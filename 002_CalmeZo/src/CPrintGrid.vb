@@ -559,13 +559,13 @@ Public Class CPrintGrid
                 m_G.DrawString(data, tF, m_Brush, m_LeftMargin + o.X, StartY + o.Y, f)
             Else
                 Dim tR As New RectangleF(m_LeftMargin + o.X, StartY + o.Y, tw, th)
-                ' Mono's printer Graphics (not its preview) places text in points while it draws lines
-                ' in hundredths of an inch, and clips the text at the rectangle taken the other way.
-                If Type.GetType("Mono.Runtime") IsNot Nothing AndAlso Not m_PDoc.PrintController.IsPreview Then
-                    tR = New RectangleF(tR.X * 0.72F, tR.Y * 0.72F, tR.Width * 0.72F, th)
-                    f.FormatFlags = StringFormatFlags.NoClip
-                End If
+                ' Mono's printer Graphics (not its preview) places text in points, not in the
+                ' hundredths of an inch of its lines, and clips it at the wrong place: the scale puts
+                ' the text where the Preview has it, at the Preview's size.
+                Dim MonoPrint As Boolean = Type.GetType("Mono.Runtime") IsNot Nothing AndAlso Not m_PDoc.PrintController.IsPreview
+                If MonoPrint Then m_G.ScaleTransform(0.72F, 0.72F) : f.FormatFlags = StringFormatFlags.NoClip
                 m_G.DrawString(data, tF, m_Brush, tR, f)
+                If MonoPrint Then m_G.ResetTransform()
             End If
         End If
     End Sub
