@@ -83,6 +83,7 @@ Public Class CPrintGrid
         End If
         m_Grid = g
         m_PDoc = New PrintDocument
+        m_PDoc.DocumentName = GetVarValue("Title")
         m_PDlg = New PrintPreviewDialog
         m_Font = New Font(FontName, FontSize, FontStyle.Regular, GraphicsUnit.Point)
         m_Brush = Brushes.Black
@@ -558,7 +559,13 @@ Public Class CPrintGrid
                 m_G.DrawString(data, tF, m_Brush, m_LeftMargin + o.X, StartY + o.Y, f)
             Else
                 Dim tR As New RectangleF(m_LeftMargin + o.X, StartY + o.Y, tw, th)
+                ' Mono's printer Graphics (not its preview) places text in points, not in the
+                ' hundredths of an inch of its lines, and clips it at the wrong place: the scale puts
+                ' the text where the Preview has it, at the Preview's size.
+                Dim MonoPrint As Boolean = Type.GetType("Mono.Runtime") IsNot Nothing AndAlso Not m_PDoc.PrintController.IsPreview
+                If MonoPrint Then m_G.ScaleTransform(0.72F, 0.72F) : f.FormatFlags = StringFormatFlags.NoClip
                 m_G.DrawString(data, tF, m_Brush, tR, f)
+                If MonoPrint Then m_G.ResetTransform()
             End If
         End If
     End Sub
