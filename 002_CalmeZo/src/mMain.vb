@@ -31,8 +31,7 @@ Public Module mMain
         If mRegInfo.PaymentDue Then fPaymentDue.ShowDialog()
         If Not OpenCompany() Then Exit Sub
 
-        mUser.InitUser("admin")
-        If New fLogin2().ShowDialog() <> DialogResult.OK Then Exit Sub
+        If Not PickUser() OrElse New fLogin2().ShowDialog() <> DialogResult.OK Then Exit Sub
 
         fDisclaimer.ShowDialog()
         Application.Run(fMain)
@@ -48,6 +47,17 @@ Public Module mMain
         If mRegInfo.Quit Then Return False
         If Not mRegInfo.RegOK Then mRegInfo.StartDemo()
         Expired = mRegInfo.Expired
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' Lists the users to pick from when USERS holds more than one (else admin) and reads the
+    ''' picked user's rights. False when the list is closed.
+    ''' </summary>
+    Public Function PickUser() As Boolean
+        Dim F As New fSearch
+        If GetQryResultN(Conn, "SELECT COUNT(*) FROM USERS", Nothing) > 1 AndAlso Not F.ShowSearch(fSearch.SearchTypes.Users) Then Return False
+        mUser.InitUser(If(F.SelID = 0, "admin", F.Grid.CurrentRow.Cells(0).Value))
         Return True
     End Function
 

@@ -11,6 +11,28 @@ Public Class StartTests
     End Sub
 
     <Fact>
+    Public Sub TheStartLogsInTheUserPickedFromTheListWithItsRights()
+        TestDb.Start()
+        Exec("INSERT INTO USERS (USERID,USERNAME,PWD,PERMSTR) VALUES (@p0,'clerk','clerk',@p1)", NewID(), "TMAT,TMAT.V,TMAT.A")
+        Try
+            Using Answering(Sub(d)
+                                Dim S As fSearch = TryCast(d, fSearch)
+                                If S Is Nothing Then Exit Sub
+                                S.txtFind.Text = "clerk"
+                                S.uba1("Select").PerformClick()
+                            End Sub)
+                Assert.True(mMain.PickUser())
+            End Using
+            Assert.Equal("clerk", mMain.mUser.Username)
+            Assert.Equal("TMAT,TMAT.V,TMAT.A", mMain.mUser.PermStr)
+            Assert.False(mMain.mUser.HasPerm("MPRT.V"))
+        Finally
+            Run("DELETE FROM USERS WHERE USERNAME='clerk'")
+            mMain.mUser.InitUser("admin")
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub EveryMenuItemOpensItsScreen()
         TestDb.Start()
         PortalServer.Start()
