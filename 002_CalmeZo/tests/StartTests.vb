@@ -14,18 +14,23 @@ Public Class StartTests
     Public Sub TheStartLogsInTheUserPickedFromTheListWithItsRights()
         TestDb.Start()
         Exec("INSERT INTO USERS (USERID,USERNAME,PWD,PERMSTR) VALUES (@p0,'clerk','clerk',@p1)", NewID(), "TMAT,TMAT.V,TMAT.A")
+        Dim Main As fMain = Global.CalmeZo.My.MyProject.Forms.fMain
+        Dim Shown As New List(Of String), Before As Integer = Main.MdiChildren.Length
         Try
             Using Answering(Sub(d)
                                 Dim S As fSearch = TryCast(d, fSearch)
-                                If S Is Nothing Then Exit Sub
+                                If S Is Nothing Then Shown.Add(d.GetType.Name) : d.Close() : Exit Sub
                                 S.txtFind.Text = "clerk"
                                 S.uba1("Select").PerformClick()
                             End Sub)
                 Assert.True(mMain.PickUser())
+                Assert.Equal("TMAT,TMAT.V,TMAT.A", mMain.mUser.PermStr)
+                ' Party Master says Access denied and closes itself; the program goes on.
+                CType(Main.MenuStrip1.Items(0), ToolStripMenuItem).DropDownItems(1).PerformClick()
+                Application.DoEvents()
             End Using
-            Assert.Equal("clerk", mMain.mUser.Username)
-            Assert.Equal("TMAT,TMAT.V,TMAT.A", mMain.mUser.PermStr)
-            Assert.False(mMain.mUser.HasPerm("MPRT.V"))
+            Assert.Equal(1, Shown.Count)
+            Assert.Equal(Before, Main.MdiChildren.Length)
         Finally
             Run("DELETE FROM USERS WHERE USERNAME='clerk'")
             mMain.mUser.InitUser("admin")
