@@ -20,10 +20,9 @@ Public Class fGroundReport
                 lblGround.Text = m_Ground
                 RefreshGrid()
             Else
-                Try
-                    Me.Close()
-                Catch ex As Exception
-                End Try
+                ' Activated comes while Show is still running; the form is closed once Show has
+                ' returned, since closing it under Show ends the program.
+                BeginInvoke(New MethodInvoker(AddressOf Close))
             End If
         End If
     End Sub

@@ -22,9 +22,8 @@ Public Class StartTests
         Using Answering(Sub(d) d.Close())
             For Each Menu As ToolStripMenuItem In Main.MenuStrip1.Items
                 For Each Item As ToolStripItem In Menu.DropDownItems
-                    ' Removing old data deletes what other tests use, migrating has its own test; the ground report closes itself
-                    ' while Mono shows it when its ground dialog is cancelled, as here.
-                    If Item.Text.StartsWith("Remove") OrElse Item.Text.StartsWith("Migrate") OrElse Item.Text = "Ground Report" Then Continue For
+                    ' Removing old data deletes what other tests use, migrating has its own test.
+                    If Item.Text.StartsWith("Remove") OrElse Item.Text.StartsWith("Migrate") Then Continue For
                     Try
                         Item.PerformClick()
                         Application.DoEvents()
