@@ -90,9 +90,9 @@ Public Class fPartyHide
     End Sub
 
     Private Sub Grid_CellContentClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles Grid.CellContentClick
-        ' A ticked checkbox stays dirty until focus moves. Committing here raises CellValueChanged
-        ' at once, so the change is saved on the click.
-        If Grid.IsCurrentCellDirty Then
+        ' A tick stays in the cell until focus moves (under Mono the cell is not even marked dirty
+        ' here). Committing here raises CellValueChanged at once, so the change is saved on the click.
+        If e.ColumnIndex = 2 Then
             Grid.CommitEdit(DataGridViewDataErrorContexts.Commit)
         End If
     End Sub

@@ -3,7 +3,7 @@ Imports System.Reflection
 ''' <summary>
 ''' fSearch, fPartyLedger, fBetDetails, fCupPartyBets and fInputEMail, each reached through its
 ''' caller: CMaster2's Find, a double-click on a balance, book or cup summary row, and CExport's
-''' e-mail.
+''' e-mail; and a tick in fPartyHide.
 ''' </summary>
 <Collection("db")>
 Public Class FormsTests
@@ -112,6 +112,20 @@ Public Class FormsTests
         End Using
         Assert.Equal("cc@example.com", X.CC)
         Assert.Equal("Party Ledger (April)", X.Subject)
+    End Sub
+
+    <Fact>
+    Public Sub ATickInHidePartiesIsSavedOnTheClick()
+        TestDb.Start()
+        Dim P As Integer = NewParty("HIDE " & NewID())
+        Dim F As New fPartyHide With {.MdiParent = MasterTests.Main()}
+        F.Show()
+        Application.DoEvents()
+        Dim Row As Integer = F.Grid.Rows.Cast(Of DataGridViewRow).First(Function(r) Val(r.Cells(1).Tag) = P).Index
+        F.Grid.CurrentCell = F.Grid.Rows(Row).Cells(2)
+        GetType(DataGridView).GetMethod("OnCellContentClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F.Grid, {New DataGridViewCellEventArgs(2, Row)})
+        Assert.Equal("H", TestDb.Scalar("SELECT STATUS FROM PARTYMASTER WHERE PARTYID=" & P))
+        F.Close()
     End Sub
 
     Private Shared Function NewParty(ByVal Name As String) As Integer
