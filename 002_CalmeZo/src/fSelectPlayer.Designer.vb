@@ -44,6 +44,7 @@ Partial Class fSelectPlayer
         Me.Grid.EditMode = System.Windows.Forms.DataGridViewEditMode.EditProgrammatically
         Me.Grid.Location = New System.Drawing.Point(10, 60)
         Me.Grid.Name = "Grid"
+        Me.Grid.ReadOnly = True
         Me.Grid.RowHeadersVisible = False
         Me.Grid.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.CellSelect
         Me.Grid.Size = New System.Drawing.Size(1078, 433)

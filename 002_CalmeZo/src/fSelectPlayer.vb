@@ -67,14 +67,14 @@ Public Class fSelectPlayer
     End Sub
 
     Private Sub Grid_CellDoubleClick(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles Grid.CellDoubleClick
-        btnSelect.PerformClick()
+        SelectOK()
     End Sub
-    Private Sub Grid_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
+    Private Sub Grid_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles Grid.KeyDown
         If e.KeyCode = Keys.Enter Then
-            btnSelect.PerformClick()
+            SelectOK()
         End If
     End Sub
-    Private Sub Grid_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs)
+    Private Sub Grid_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs) Handles Grid.KeyPress
         GridKeyPress(e.KeyChar, Grid, 0)
     End Sub
 

@@ -91,11 +91,15 @@ Public Class PlayerMeterKhaddaTests
         Run("INSERT INTO PLAYERMASTER (PLAYERID,TEAMID,PLAYERNAME) VALUES (" & PlayerID & "," & T1 & ",'Player " & PlayerID & "')")
         Dim f As fPlayerBets = Open(New fPlayerBets)
         OnDialog("fSelectPlayer", Sub(d)
+                                      ' A double-click on the player's row picks it.
                                       Dim g As DataGridView = d.Controls.Find("Grid", True)(0)
-                                      g.CurrentCell = g.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells(2).Value = PlayerID).Cells(0)
-                                      Invoke(d, "SelectOK")
+                                      Dim Row As Integer = g.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells(2).Value = PlayerID).Index
+                                      g.CurrentCell = g.Rows(Row).Cells(0)
+                                      GetType(DataGridView).GetMethod("OnCellDoubleClick", Flags).Invoke(g, {New DataGridViewCellEventArgs(0, Row)})
+                                      If d.Visible Then d.Close()
                                   End Sub)
         f.btnPlayer.PerformClick()
+        Assert.Equal(PlayerID, f.GetType.GetField("m_PlayerID", Flags).GetValue(f))
 
         ' A: Y 30 runs at 100 a run; B: N 40 at 50, modified to 60; A: N 25 at 10, deleted.
         Bet(f, A, "txtPRuns,txtRate,txtYN", "30", "100", "Y")
