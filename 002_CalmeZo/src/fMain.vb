@@ -29,12 +29,12 @@ Public Class fMain
         m = AddMenu("&Match Reports")
         AddItem(m, "Match Ledger", Function() New fMatchLedger)
         AddItem(m, "Match Results", Function() New fMatchResults)
-        AddMatchItem(m, "Match Summary", Function(ID) New fMatchSummary2 With {.MatchID = ID})
+        AddMatchItem(m, "Match Summary", Function(ID) New fMatchSummary2 With {.MatchID = ID}, DeclaredOnly:=True)
         AddMatchItem(m, "Khadda Summary", Function(ID) New fKhaddaSummary With {.MatchID = ID})
         AddMatchItem(m, "Meter Summary", Function(ID) New fMeterSummary With {.MatchID = ID})
         AddMatchItem(m, "Player Summary", Function(ID) New fPlayerSummary2 With {.MatchID = ID})
         AddItem(m, "Cup Summary", Function() New fCupSummary)
-        AddMatchItem(m, "Cup Party Summary", Function(ID) New fCupPSummary With {.CupID = ID}, True)
+        AddMatchItem(m, "Cup Party Summary", Function(ID) New fCupPSummary With {.CupID = ID}, True, True)
         AddItem(m, "Bets Modify Report", Function() New fBetsModifyReport)
         AddItem(m, "Ground Report", Function() New fGroundReport)
         AddItem(m, "Patti Detail", Function()
@@ -108,11 +108,12 @@ Public Class fMain
     End Sub
 
     ''' <summary>
-    ''' A screen of one match, or of one cup, gets it picked through fSelectMatch first.
+    ''' A screen of one match, or of one cup, gets it picked through fSelectMatch first; a report
+    ''' of a declared one only lists the declared ones.
     ''' </summary>
-    Private Sub AddMatchItem(ByVal Menu As ToolStripMenuItem, ByVal Text As String, ByVal MakeForm As Func(Of Integer, Form), Optional ByVal CupMode As Boolean = False)
+    Private Sub AddMatchItem(ByVal Menu As ToolStripMenuItem, ByVal Text As String, ByVal MakeForm As Func(Of Integer, Form), Optional ByVal CupMode As Boolean = False, Optional ByVal DeclaredOnly As Boolean = False)
         AddItem(Menu, Text, Function()
-                                Dim S As New fSelectMatch With {.CupMode = CupMode}
+                                Dim S As New fSelectMatch With {.CupMode = CupMode, .DeclaredOnly = DeclaredOnly}
                                 If S.ShowDialog(Me) <> DialogResult.OK Then Return Nothing
                                 S.Close()
                                 Return MakeForm(If(CupMode, S.CupID, S.MatchID))

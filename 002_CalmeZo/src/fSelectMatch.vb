@@ -123,6 +123,7 @@ Public Class fSelectMatch
 
             If DeclaredOnly = True Then
                 strWhere = "Where a.Declared='Y'"
+                ChkShowAll.Visible = False
             Else
                 ' Only 'N' or null counts as undeclared for cups; any other value shows only under
                 ' Show All.
