@@ -43,6 +43,12 @@ Public Class fMain
                                        Return New fPattiDetail With {.PartyID = S.SelID}
                                    End Function)
         AddItem(m, "Patti Detail 2", Function() New fPattiDetail2)
+        AddMatchesItem(m, "Match Summary (Multiple Matches)", Function(IDs) New fMatchSummary2 With {.MatchID = IDs(0), .MatchIDs = String.Join(",", IDs)})
+        AddMatchesItem(m, "Patti Detail (Multiple Matches)", Function(IDs)
+                                                                 Dim S As New fSearch
+                                                                 If Not S.ShowSearch(fSearch.SearchTypes.Parties) Then Return Nothing
+                                                                 Return New fPattiDetail With {.PartyID = S.SelID, .MatchID = IDs(0), .MatchIDs = String.Join(",", IDs)}
+                                                             End Function)
         AddItem(m, "Schedule", Function() New fSchedule)
 
         m = AddMenu("&Party Reports")
@@ -116,6 +122,21 @@ Public Class fMain
                                 If S.ShowDialog(Me) <> DialogResult.OK Then Return Nothing
                                 S.Close()
                                 Return MakeForm(If(CupMode, S.CupID, S.MatchID))
+                            End Function)
+    End Sub
+
+    Private m_MatchIDs As New List(Of String)
+
+    ''' <summary>
+    ''' A screen of several declared matches gets them ticked in fSelectMatchMulti first, which
+    ''' starts with the ticks of the last pick.
+    ''' </summary>
+    Private Sub AddMatchesItem(ByVal Menu As ToolStripMenuItem, ByVal Text As String, ByVal MakeForm As Func(Of List(Of String), Form))
+        AddItem(Menu, Text, Function()
+                                Dim S As New fSelectMatchMulti With {.MatchIDs = m_MatchIDs}
+                                If S.ShowDialog(Me) <> DialogResult.OK Then Return Nothing
+                                S.Close()
+                                Return MakeForm(m_MatchIDs)
                             End Function)
     End Sub
 

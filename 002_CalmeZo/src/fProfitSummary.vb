@@ -122,8 +122,8 @@ Public Class fProfitSummary
                 r.Cells(0).Value = CType(rs.Rows(cRow)("MATCHDATE"), Date).ToString("dd/MM/yyyy")
                 r.Cells(1).Value = rs.Rows(cRow)("MatchName")
 
-                ' The stored sum is negated in this view, so a positive PROFIT sum lands in the
-                ' Loss column. The partner-wise view uses the stored sign as is.
+                ' The stored sum is the parties' result, so the book's is its negation: a positive
+                ' PROFIT sum lands in the Loss column.
                 nProfit = -eNullN(rs.Rows(cRow)("Profit"))
 
                 ' Zero counts as profit and goes to the Profit column.
@@ -237,7 +237,7 @@ Public Class fProfitSummary
                     r.Cells(0).Value = CType(rs.Rows(cRow)("MATCHDATE"), Date).ToString("dd/MM/yyyy")
                     r.Cells(1).Tag = rs.Rows(cRow)("MatchID")
                     r.Cells(1).Value = rs.Rows(cRow)("MatchName")
-                    nProfit = eNullN(rs.Rows(cRow)("Profit"))
+                    nProfit = -eNullN(rs.Rows(cRow)("Profit"))
 
                     If nProfit < 0 Then
                         r.Cells(3).Value = Format(-nProfit, "#0.00")

@@ -118,7 +118,8 @@ Public Module mMain
     Public Function GetAmtColor(ByVal Amt As Decimal) As Color
         If Amt < 0 Then Return Color.FromArgb(255, 150, 150)
         If Amt > 0 Then Return Color.FromArgb(150, 230, 150)
-        Return Color.White
+        ' Zero keeps the Gold of the total labels, readable under their white or black text.
+        Return Color.Gold
     End Function
 
     Public Function GetAmtColor2(ByVal Amt As Decimal) As Color
