@@ -126,6 +126,22 @@ Public Module mMain
         Return Color.White
     End Function
 
+    ''' <summary>
+    ''' Every MsgBox of the program: the Visual Basic one. Under Mono its form stays, closed and
+    ''' undisposed, among the owned forms of the window whose modal loop showed it; a dialog made
+    ''' with New and never disposed would, when finalized, let that form go and lay itself out on
+    ''' the finalizer thread with its fonts already freed, which ends the program. So closed owned
+    ''' forms are disposed here. Windows shows no form for a message box, and nothing changes there.
+    ''' </summary>
+    Public Function MsgBox(ByVal Prompt As Object, Optional ByVal Buttons As MsgBoxStyle = MsgBoxStyle.OkOnly, Optional ByVal Title As Object = Nothing) As MsgBoxResult
+        MsgBox = Interaction.MsgBox(Prompt, Buttons, Title)
+        For Each F As Form In Application.OpenForms
+            For Each O As Form In F.OwnedForms
+                If Not O.IsHandleCreated Then O.Dispose()
+            Next
+        Next
+    End Function
+
     Public Sub SetFormColors(ByVal F As Form)
         F.BackColor = Color.FromArgb(235, 252, 255)
         F.KeyPreview = True

@@ -114,6 +114,42 @@ Public Class FormsTests
         Assert.Equal("Party Ledger (April)", X.Subject)
     End Sub
 
+    ''' <summary>
+    ''' CalmeZo.exe ends when Mono, finalizing a dialog, lets go a form that the dialog still owns
+    ''' and lays the dialog out with its fonts already freed. This host ignores exceptions on the
+    ''' finalizer thread (its config sets legacyUnhandledExceptionPolicy), so what ends the program
+    ''' is checked: the message box of fInputEMail's OK with no address must not stay owned.
+    ''' </summary>
+    <Fact>
+    Public Sub ADialogThatShowedAMessageBoxIsCollectedAndTheProgramGoesOn()
+        TestDb.Start()
+        Dim Dialog As WeakReference = ShowEMailWithNoAddress()
+        GC.Collect()
+        GC.WaitForPendingFinalizers()
+        Assert.False(Dialog.IsAlive)
+        Assert.False(MasterTests.Main().IsDisposed)
+    End Sub
+
+    Private Shared Function ShowEMailWithNoAddress() As WeakReference
+        Dim F As New fInputEMail, Seen As Form = Nothing
+        Using Answering(Sub(d)
+                            If d IsNot F Then
+                                Seen = d
+                                d.Close()
+                            ElseIf Seen IsNot Nothing Then
+                                F.Close()
+                            ElseIf F.Tag Is Nothing Then
+                                F.Tag = "OK"
+                                F.BeginInvoke(New Action(AddressOf F.uba1("Ok").PerformClick))
+                            End If
+                        End Sub)
+            F.ShowDialog()
+        End Using
+        Assert.NotNull(Seen)
+        Assert.Empty(F.OwnedForms)
+        Return New WeakReference(F)
+    End Function
+
     Private Shared Function NewParty(ByVal Name As String) As Integer
         Dim ID As Integer = NewID()
         Exec("INSERT INTO PARTYMASTER (PARTYID,PARTY,TYPEID,GROUPID,STATUS,M_PER,M_COMM) VALUES (@p0,@p1,1,101,'R',100,0)", ID, Name)
