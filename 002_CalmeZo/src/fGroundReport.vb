@@ -20,9 +20,10 @@ Public Class fGroundReport
                 lblGround.Text = m_Ground
                 RefreshGrid()
             Else
-                ' Activated comes while Show is still running; the form is closed once Show has
-                ' returned, since closing it under Show ends the program.
-                BeginInvoke(New MethodInvoker(AddressOf Close))
+                Try
+                    Me.Close()
+                Catch ex As Exception
+                End Try
             End If
         End If
     End Sub

@@ -109,8 +109,8 @@ Public Class fMain
                                 Dim F As Form = MakeForm()
                                 If F Is Nothing Then Exit Sub
                                 F.MdiParent = Me
-                                ' Mono ends the program when a child closes itself in Load (Access denied), so
-                                ' that close waits until Show is over.
+                                ' Mono ends the program when a child closes itself while Show runs (Access denied
+                                ' in Load, a cancelled dialog in Activated), so that close waits until Show is over.
                                 Dim Loading As Boolean = True
                                 AddHandler F.FormClosing, Sub(s, e) If Loading Then e.Cancel = True : F.BeginInvoke(New Action(AddressOf F.Close))
                                 F.Show()
