@@ -32,7 +32,7 @@ Public Class SlipsTests
     End Sub
 
     ''' <summary>
-    ''' Issue 18, items 6 and 7: the partner-wise Profit Summary shows a match the book lost as a
+    ''' The partner-wise Profit Summary shows a match the book lost as a
     ''' loss, as the plain one does, and Match Summary over two matches sums them.
     ''' </summary>
     <Fact>
