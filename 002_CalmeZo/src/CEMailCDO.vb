@@ -58,8 +58,9 @@ Public Class CEMailCDO
         Catch ex As Exception
             If Not NoMsg Then MsgBox("Error: Can't send e-mail" & vbCrLf & ex.Message, MsgBoxStyle.Critical)
         Finally
-            ' Runs on success and failure, so the wait window is always hidden.
-            If Not NoMsg Then fWait.Hide()
+            ' Runs on success and failure, so the wait window is always closed. A hidden one would
+            ' stay the shared fWait, which Mono disables in a later dialog and then will not close.
+            If Not NoMsg Then fWait.Close()
         End Try
         Return False
     End Function

@@ -160,6 +160,8 @@ Public Class CMaster2
             m_RScroll.Maximum = m_RTable.Rows.Count
             If HasRGrid Then m_RGrid.Rows.Add(New Object() {Rw(0)})
             m_RScroll.Value = m_RTable.Rows.Count
+            ' An empty list's Maximum of 0 took Minimum down with it; record 1 is the first again.
+            m_RScroll.Minimum = 1
         Else
             If HasRGrid Then
                 m_RGrid.Rows(m_CurRow).Cells(0).Value = Row(m_DispField)
@@ -252,7 +254,8 @@ Public Class CMaster2
         m_UBA.SetButtons()
         m_RLabel = m_Form.Controls("RLabel")
         m_RScroll = m_Form.Controls("RScroll")
-        If HasRGrid Then m_RGrid = m_Form.Controls("RGrid")
+        ' Read-only, as Mono starts editing the current cell on a click whatever its EditMode.
+        If HasRGrid Then m_RGrid = m_Form.Controls("RGrid") : m_RGrid.ReadOnly = True
         m_Table = sTable
         m_IDField = sIDField
         m_DispField = sDispField
@@ -304,6 +307,7 @@ Public Class CMaster2
         End If
         ' Starts on the last record.
         m_RScroll.Value = m_RTable.Rows.Count
+        If m_RTable.Rows.Count > 0 Then m_RScroll.Minimum = 1
         ' With one record the Value may already be 1 and ValueChanged would not fire, so the
         ' display is forced.
         If m_RTable.Rows.Count = 1 Then RScrollChange(True)
@@ -407,6 +411,9 @@ lblMod:
         ' Mono raises ValueChanged when Init sets Minimum, before RefreshRTable makes the list.
         If m_RTable Is Nothing Then Exit Sub
         If m_RTable.Rows.Count = 0 Then
+            ' No record is current, so the first one saved is shown as a move.
+            m_CurRow = -1
+            m_RLabel.Text = "0/0"
             ClearData()
             Exit Sub
         End If

@@ -49,6 +49,7 @@ Partial Class fCommitedBalances
         DataGridViewCellStyle2.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
         Me.Grid.DefaultCellStyle = DataGridViewCellStyle2
         Me.Grid.EditMode = System.Windows.Forms.DataGridViewEditMode.EditProgrammatically
+        Me.Grid.ReadOnly = True
         Me.Grid.Location = New System.Drawing.Point(12, 60)
         Me.Grid.Name = "Grid"
         Me.Grid.RowHeadersVisible = False

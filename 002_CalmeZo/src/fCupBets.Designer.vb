@@ -262,13 +262,13 @@ Partial Class fCupBets
                     Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.Grid.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.Grid.EditMode = System.Windows.Forms.DataGridViewEditMode.EditProgrammatically
+        Me.Grid.ReadOnly = True
         Me.Grid.Location = New System.Drawing.Point(300, 141)
         Me.Grid.Name = "Grid"
         Me.Grid.RowHeadersVisible = False
         Me.Grid.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
         Me.Grid.Size = New System.Drawing.Size(650, 366)
         Me.Grid.TabIndex = 18
-        Me.Grid.TabStop = False
         '
         'SGrid1
         '

@@ -259,6 +259,7 @@ Partial Class fMeterBets
         Me.Grid.ColumnHeadersDefaultCellStyle.Font = New System.Drawing.Font("Calibri", 11.25!, System.Drawing.FontStyle.Bold)
         Me.Grid.DefaultCellStyle.Font = New System.Drawing.Font("Calibri", 11.25!)
         Me.Grid.EditMode = System.Windows.Forms.DataGridViewEditMode.EditProgrammatically
+        Me.Grid.ReadOnly = True
         Me.Grid.RowHeadersVisible = False
         Me.Grid.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
         Me.Grid.Location = New System.Drawing.Point(11, 141)

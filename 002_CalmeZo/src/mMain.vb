@@ -145,12 +145,22 @@ Public Module mMain
     ''' forms are disposed here. Windows shows no form for a message box, and nothing changes there.
     ''' </summary>
     Public Function MsgBox(ByVal Prompt As Object, Optional ByVal Buttons As MsgBoxStyle = MsgBoxStyle.OkOnly, Optional ByVal Title As Object = Nothing) As MsgBoxResult
+        ' Mono leaves the keyboard with the closed box, and a click on the control that had it does
+        ' not take it back (it is still its form's active control), so it gets it back here.
+        Dim Had As Control = Nothing
+        If Type.GetType("Mono.Runtime") IsNot Nothing Then Had = Application.OpenForms.Cast(Of Control).Select(AddressOf FocusedIn).FirstOrDefault(Function(C) C IsNot Nothing)
         MsgBox = Interaction.MsgBox(Prompt, Buttons, Title)
+        If Had IsNot Nothing AndAlso Had.CanFocus Then Had.Focus()
         For Each F As Form In Application.OpenForms
             For Each O As Form In F.OwnedForms
                 If Not O.IsHandleCreated Then O.Dispose()
             Next
         Next
+    End Function
+
+    Private Function FocusedIn(ByVal C As Control) As Control
+        If C.Focused Then Return C
+        Return C.Controls.Cast(Of Control).Select(AddressOf FocusedIn).FirstOrDefault(Function(F) F IsNot Nothing)
     End Function
 
     Public Sub SetFormColors(ByVal F As Form)
@@ -175,17 +185,25 @@ Public Module mMain
     End Function
 
     ''' <summary>
-    ''' Moves to the next row, below the current one, whose text in column Col starts with the
-    ''' typed character.
+    ''' Moves to the next row, below the current one, whose text starts with the typed character.
+    ''' The text is the row's first cell that holds one and not a number, from the current cell's
+    ''' column on, or from Col (in the balance grids column 0 is the Sr. number before the name).
     ''' </summary>
     Public Sub GridKeyPress(ByVal KeyChar As Char, ByVal Grid As DataGridView, ByVal Col As Integer)
+        If Grid.CurrentCell IsNot Nothing Then Col = Math.Max(Col, Grid.CurrentCell.ColumnIndex)
         Dim Start As Integer = If(Grid.CurrentRow Is Nothing, 0, Grid.CurrentRow.Index + 1)
         For i As Integer = 0 To Grid.Rows.Count - 1
             Dim r As DataGridViewRow = Grid.Rows((Start + i) Mod Grid.Rows.Count)
-            If r.Visible AndAlso eNull(r.Cells(Col).Value).StartsWith(KeyChar, StringComparison.OrdinalIgnoreCase) Then
-                Grid.CurrentCell = r.Cells(Col)
-                Exit Sub
-            End If
+            If Not r.Visible Then Continue For
+            For c As Integer = Col To Grid.Columns.Count - 1
+                Dim s As String = Convert.ToString(r.Cells(c).Value)
+                If s = "" OrElse IsNumeric(s) Then Continue For
+                If s.StartsWith(KeyChar, StringComparison.OrdinalIgnoreCase) Then
+                    Grid.CurrentCell = r.Cells(c)
+                    Exit Sub
+                End If
+                Exit For
+            Next
         Next
     End Sub
 

@@ -3,7 +3,7 @@ Imports System.Reflection
 ''' <summary>
 ''' fSearch, fPartyLedger, fBetDetails, fCupPartyBets and fInputEMail, each reached through its
 ''' caller: CMaster2's Find, a double-click on a balance, book or cup summary row, and CExport's
-''' e-mail; and a tick in fPartyHide.
+''' e-mail; a tick in fPartyHide; and a letter typed in fCommitedBalances.
 ''' </summary>
 <Collection("db")>
 Public Class FormsTests
@@ -126,6 +126,29 @@ Public Class FormsTests
         GetType(DataGridView).GetMethod("OnCellContentClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F.Grid, {New DataGridViewCellEventArgs(2, Row)})
         Assert.Equal("H", TestDb.Scalar("SELECT STATUS FROM PARTYMASTER WHERE PARTYID=" & P))
         F.Close()
+    End Sub
+
+    <Fact>
+    Public Sub ALetterInTheBalancesPassesTheBlankRowToAMatchingParty()
+        TestDb.Start()
+        Dim A As String = "ZA " & NewID(), B As String = "ZB " & NewID()
+        For Each Name As String In {A, B}
+            Dim P As Integer = NewParty(Name)
+            TestDb.Run("UPDATE PARTYMASTER SET COMMITED=0 WHERE PARTYID=" & P)
+            Voucher(P, Today, 100, "COMMITED")
+        Next
+        ' After ZB come the blank row and the grand total, then ZA; Party Balances puts its Sr.
+        ' number before the name.
+        For Each F As Form In {New fCommitedBalances, New fPartyBalances}
+            F.MdiParent = MasterTests.Main()
+            F.Show()
+            Dim Grid As DataGridView = F.Controls.Find("Grid", True)(0)
+            Dim Col As Integer = If(TypeOf F Is fPartyBalances, 1, 0)
+            Grid.CurrentCell = Grid.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells(Col).Value = B).Cells(0)
+            GetType(Control).GetMethod("OnKeyPress", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Grid, {New KeyPressEventArgs("z"c)})
+            Assert.Equal(A, Grid.CurrentRow.Cells(Col).Value)
+            F.Close()
+        Next
     End Sub
 
     ''' <summary>

@@ -101,6 +101,23 @@ Public Class MasterTests
         Assert.Equal(N & " C", F.RGrid.CurrentCell.Value)
     End Sub
 
+    <Fact>
+    Public Sub PreviousOnTheFirstRecordOfAListOpenedEmptyStaysOnIt()
+        TestDb.Start()
+        Dim F As New fGroup With {.GroupType = 7, .MdiParent = Main()}
+        F.Show()
+        For Each S As String In {"EMPTY A", "EMPTY B"}
+            F.uba1("New").PerformClick()
+            F.txtGroup.Text = S
+            F.uba1("Save").PerformClick()
+        Next
+        F.RScroll.Value = 1
+        ' The scroll bar's left arrow: one SmallChange down, no lower than Minimum.
+        F.RScroll.Value = Math.Max(F.RScroll.Minimum, F.RScroll.Value - F.RScroll.SmallChange)
+        Assert.Equal("1/2", F.RLabel.Text)
+        Assert.Equal("EMPTY A", F.txtGroup.Text)
+    End Sub
+
     ''' <summary>
     ''' The main window: a screen is made its child before Show, as fMain's menu does.
     ''' </summary>
