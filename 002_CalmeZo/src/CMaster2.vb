@@ -307,7 +307,6 @@ Public Class CMaster2
         End If
         ' Starts on the last record.
         m_RScroll.Value = m_RTable.Rows.Count
-        If m_RTable.Rows.Count > 0 Then m_RScroll.Minimum = 1
         ' With one record the Value may already be 1 and ValueChanged would not fire, so the
         ' display is forced.
         If m_RTable.Rows.Count = 1 Then RScrollChange(True)
