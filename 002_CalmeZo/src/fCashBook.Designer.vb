@@ -56,6 +56,7 @@ Partial Class fCashBook
         DataGridViewCellStyle6.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
         Me.Grid.DefaultCellStyle = DataGridViewCellStyle6
         Me.Grid.EditMode = System.Windows.Forms.DataGridViewEditMode.EditProgrammatically
+        Me.Grid.ReadOnly = True
         Me.Grid.Location = New System.Drawing.Point(12, 84)
         Me.Grid.Name = "Grid"
         Me.Grid.RowHeadersVisible = False

@@ -77,6 +77,7 @@ Partial Class fCupPSummary
         DataGridViewCellStyle1.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
         Me.Grid.DefaultCellStyle = DataGridViewCellStyle1
         Me.Grid.EditMode = System.Windows.Forms.DataGridViewEditMode.EditProgrammatically
+        Me.Grid.ReadOnly = True
         Me.Grid.Location = New System.Drawing.Point(10, 60)
         Me.Grid.Name = "Grid"
         Me.Grid.RowHeadersVisible = False

@@ -55,6 +55,7 @@ Partial Class fDayBook
         DataGridViewCellStyle2.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
         Me.Grid.DefaultCellStyle = DataGridViewCellStyle2
         Me.Grid.EditMode = System.Windows.Forms.DataGridViewEditMode.EditProgrammatically
+        Me.Grid.ReadOnly = True
         Me.Grid.Location = New System.Drawing.Point(10, 62)
         Me.Grid.Name = "Grid"
         Me.Grid.RowHeadersVisible = False

@@ -146,6 +146,7 @@ Partial Class fMatchBets
         DataGridViewCellStyle2.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
         Me.PGrid.DefaultCellStyle = DataGridViewCellStyle2
         Me.PGrid.EditMode = System.Windows.Forms.DataGridViewEditMode.EditProgrammatically
+        Me.PGrid.ReadOnly = True
         Me.PGrid.Location = New System.Drawing.Point(11, 141)
         Me.PGrid.Name = "PGrid"
         DataGridViewCellStyle3.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
@@ -157,6 +158,7 @@ Partial Class fMatchBets
         DataGridViewCellStyle3.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
         Me.PGrid.RowHeadersDefaultCellStyle = DataGridViewCellStyle3
         Me.PGrid.RowHeadersVisible = False
+        Me.PGrid.RowTemplate.Height = 26
         Me.PGrid.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
         Me.PGrid.Size = New System.Drawing.Size(271, 366)
         Me.PGrid.TabIndex = 93

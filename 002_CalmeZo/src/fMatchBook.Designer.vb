@@ -130,6 +130,7 @@ Partial Class fMatchBook
                     Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
         Me.Grid1.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.Grid1.EditMode = System.Windows.Forms.DataGridViewEditMode.EditProgrammatically
+        Me.Grid1.ReadOnly = True
         Me.Grid1.Location = New System.Drawing.Point(10, 115)
         Me.Grid1.Name = "Grid1"
         Me.Grid1.RowHeadersVisible = False

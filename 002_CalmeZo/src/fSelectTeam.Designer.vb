@@ -40,6 +40,7 @@ Partial Class fSelectTeam
         Me.Grid.AlternatingRowsDefaultCellStyle = DataGridViewCellStyle1
         Me.Grid.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.Grid.EditMode = System.Windows.Forms.DataGridViewEditMode.EditProgrammatically
+        Me.Grid.ReadOnly = True
         Me.Grid.Location = New System.Drawing.Point(10, 9)
         Me.Grid.Name = "Grid"
         Me.Grid.RowHeadersVisible = False

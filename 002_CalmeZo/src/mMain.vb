@@ -243,6 +243,12 @@ Public Module mMain
     End Function
 
     Public Sub EditVoucher(ByVal TransID As Integer, ByVal PartyID As Integer)
+        ' fVoucher browses and saves journal vouchers only (TransSrc 1); the rest are posted by
+        ' declarations, cups and the data removal, and are not opened.
+        Using Cmd As New FbCommand("SELECT TRANSSRC FROM ACTRANSMASTER WHERE TRANSID=@TransID", Conn)
+            Cmd.Parameters.AddWithValue("@TransID", TransID)
+            If mProc2.eNullN(Cmd.ExecuteScalar()) <> Constants.eTransSrc.Journal Then Return
+        End Using
         Dim F As New fVoucher
         F.TransID = TransID
         F.MdiParent = fMain

@@ -1,9 +1,9 @@
 Imports System.Reflection
 
 ''' <summary>
-''' fSearch, fPartyLedger, fBetDetails, fCupPartyBets and fInputEMail, each reached through its
-''' caller: CMaster2's Find, a double-click on a balance, book or cup summary row, and CExport's
-''' e-mail; a tick in fPartyHide; and a letter typed in fCommitedBalances.
+''' fSearch, fPartyLedger, fVoucher, fBetDetails, fCupPartyBets and fInputEMail, each reached
+''' through its caller: CMaster2's Find, a double-click on a balance, ledger, book or cup summary
+''' row, and CExport's e-mail; a tick in fPartyHide; and a letter typed in fCommitedBalances.
 ''' </summary>
 <Collection("db")>
 Public Class FormsTests
@@ -46,6 +46,25 @@ Public Class FormsTests
         Assert.Equal(FmtAmt(200), L.Grid.Rows(2).Cells(3).Value)
         Assert.Equal(FmtBal(300), L.Grid.Rows(2).Cells(4).Value)
         Assert.Equal(FmtBal(300), L.lblTotal.Text)
+    End Sub
+
+    ''' <summary>
+    ''' fVoucher lists journal vouchers only, so a declaration's row opens nothing (it used to end
+    ''' the program in fVoucher's Load), and a journal row opens that voucher.
+    ''' </summary>
+    <Fact>
+    Public Sub DoubleClickOnALedgerRowOpensItsJournalVoucherOnly()
+        TestDb.Start()
+        Dim P As Integer = NewParty("LEDGER " & NewID())
+        Voucher(P, #4/1/2024#, 500, "PAID")
+        Voucher(P, #4/2/2024#, -200, "RESULT", eTransSrc.Declaration)
+        Dim L As New fPartyLedger With {.PartyID = P, .MdiParent = MasterTests.Main()}
+        L.Show()
+        Dim Before As Integer = Application.OpenForms.OfType(Of fVoucher).Count
+        CallPrivate(L, "Grid_CellDoubleClick", L.Grid, New DataGridViewCellEventArgs(1, 2))
+        Assert.Equal(Before, Application.OpenForms.OfType(Of fVoucher).Count)
+        CallPrivate(L, "Grid_CellDoubleClick", L.Grid, New DataGridViewCellEventArgs(1, 1))
+        Assert.Equal("PAID", Application.OpenForms.OfType(Of fVoucher).Last().txtNarration.Text)
     End Sub
 
     <Fact>
@@ -193,9 +212,9 @@ Public Class FormsTests
         Return ID
     End Function
 
-    Friend Shared Sub Voucher(ByVal PartyID As Integer, ByVal D As Date, ByVal Amt As Decimal, ByVal Narration As String)
+    Friend Shared Sub Voucher(ByVal PartyID As Integer, ByVal D As Date, ByVal Amt As Decimal, ByVal Narration As String, Optional ByVal Src As eTransSrc = eTransSrc.Journal)
         Dim T As Integer = NewID()
-        Exec("INSERT INTO ACTRANSMASTER (TRANSID,TRANSDATE,BOOK,TRANSSRC) VALUES (@p0,@p1,'J',1)", T, D)
+        Exec("INSERT INTO ACTRANSMASTER (TRANSID,TRANSDATE,BOOK,TRANSSRC) VALUES (@p0,@p1,'J',@p2)", T, D, CInt(Src))
         Exec("INSERT INTO ACTRANSDETAIL (TRANSID,SUBID,SRNO,PARTYID,NARRATION,AMT) VALUES (@p0,1,1,@p1,@p2,@p3)", T, PartyID, Narration, Amt)
     End Sub
 
