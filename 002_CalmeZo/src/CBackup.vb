@@ -20,6 +20,7 @@ Public Class CBackup
         Dim sBackupFilePath As String
         Dim sRealBakFileName As String
         Dim ibacno As Integer
+        Dim bDone As Boolean = False
         BackupComplete = False
         On Error GoTo L0
 
@@ -48,9 +49,9 @@ Public Class CBackup
 
         If iBakNo = 99 Then
             If String.IsNullOrEmpty(CompCode) Then
-                sRealBakFileName = sWinPath.Substring(0, 2) & "\MBC" & CompCode & ".bak"
-            Else
                 sRealBakFileName = sWinPath.Substring(0, 2) & "\MBC.bak"
+            Else
+                sRealBakFileName = sWinPath.Substring(0, 2) & "\MBC" & CompCode & ".bak"
             End If
             ' If that file already exists, a normal rotating backup is made instead.
             If My.Computer.FileSystem.FileExists(sRealBakFileName) Then iBakNo = 0
@@ -89,6 +90,7 @@ Public Class CBackup
             If objEn.EncryptFile(sRealBakFileName, "DBCBM.FDB") Then
                 Cfg.Item("AUTOBKDATE") = Date.Now.ToString("yyyyMMdd")
                 Cfg.Item("AUTOBKNO") = ibacno
+                bDone = True
             End If
             objEn = Nothing
 
@@ -100,7 +102,7 @@ Public Class CBackup
         End If
 
         ' Errors are ignored from here, so one undeletable file does not stop the clean-up.
-        If iBakNo = 99 Then
+        If iBakNo = 99 AndAlso bDone Then
 
             ' Delete the other backup files
             On Error Resume Next
@@ -115,7 +117,7 @@ Public Class CBackup
         End If
 
 
-        BackupComplete = True
+        BackupComplete = bDone
         BackupFile = sRealBakFileName
         Exit Sub
 ' BackupComplete stays False on this path.
