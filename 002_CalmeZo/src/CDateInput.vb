@@ -34,7 +34,8 @@ Public Class CDateInput
     Private Sub m_TxtBox_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles m_TxtBox.Validating
         If m_TxtBox.Text.Length > 0 Then
             If m_TxtBox.Visible Then
-                If Not IsDate(m_TxtBox.Text) Then
+                Dim oDate As DateTime
+                If Not DateTime.TryParseExact(m_TxtBox.Text, "dd/MM/yyyy", Nothing, Globalization.DateTimeStyles.AllowInnerWhite, oDate) Then
                     MsgBox("Invalid Date", MsgBoxStyle.Exclamation)
                     e.Cancel = True
                 End If
