@@ -66,14 +66,14 @@ Public Class CExport
 
         ' Row 1 is left blank; the main title goes on row 2.
         Dim r As Integer = 1
-        ' Excel column letters come from a single character code starting at 65 ("A"), one letter
-        ' per visible grid column, so hidden columns leave no gaps in the sheet.
+        ' Excel column letters are built from a column code starting at 65 ("A"), one column per
+        ' visible grid column, so hidden columns leave no gaps in the sheet.
         Dim cn As Integer = 65
         Dim ace As String = ChrW(cn)
 
         For Each c As DataGridViewColumn In Grid.Columns
             If c.Visible Then
-                ace = ChrW(cn)
+                ace = ColName(cn)
                 xlWorkSheet.Columns(ace + ":" + ace).ColumnWidth = c.Width \ 10
                 xlWorkSheet.Columns(ace + ":" + ace).Font.Name = Grid.DefaultCellStyle.Font.Name
                 xlWorkSheet.Columns(ace + ":" + ace).Font.Size = Grid.DefaultCellStyle.Font.Size
@@ -138,7 +138,7 @@ Public Class CExport
         cn = 65
         For Each c As DataGridViewColumn In Grid.Columns
             If c.Visible Then
-                ace = ChrW(cn)
+                ace = ColName(cn)
                 With xlWorkSheet.range(ace & r)
                     .FormulaR1C1 = c.HeaderText
                     .Font.Name = Grid.ColumnHeadersDefaultCellStyle.Font.Name
@@ -191,7 +191,7 @@ Public Class CExport
                     ' cn1 counts every grid column, hidden ones included, so it stays aligned with
                     ' the row's cell index, while cn only advances for visible columns.
                     Dim v As String = mProc2.eNull(R1.Cells(cn1).Value)
-                    col = ChrW(cn)
+                    col = ColName(cn)
                     With xlWorkSheet.Range(col & r)
                         If f Then
                             .Font.Bold = R1.DefaultCellStyle.Font.Bold
@@ -222,7 +222,7 @@ Public Class CExport
                                     ' so Excel stores a number, e.g. "1,234.50" becomes 1234.50.
                                     If v.Contains(",") Then v = v.Replace(",", "")
                                 End If
-                            Case DataGridViewContentAlignment.MiddleCenter, DataGridViewContentAlignment.BottomCenter
+                            Case DataGridViewContentAlignment.TopCenter, DataGridViewContentAlignment.MiddleCenter, DataGridViewContentAlignment.BottomCenter
                                 .HorizontalAlignment = -4108 'Excel.XlHAlign.xlHAlignCenter
                         End Select
 
@@ -278,12 +278,17 @@ Public Class CExport
                 ' The workbook is only closed when it is mailed; otherwise Excel is left open and
                 ' visible for the user.
                 xlWorkBook.close()
+                xlApp.Quit()
                 SendMail(f1.FullName)
             Else
                 xlApp.visible = True
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly)
+            Try
+                xlApp.visible = True
+            Catch ex2 As Exception
+            End Try
         End Try
 
         ' References are dropped and a collection forced so the COM wrappers holding Excel are
@@ -307,6 +312,16 @@ Public Class CExport
             If d.Length = 9 Then Return IsDate(d.Substring(0, 2) + "-" + d.Substring(2, 3) + "-" + d.Substring(5, 4))
         End If
         Return False
+    End Function
+
+    Private Shared Function ColName(ByVal code As Integer) As String
+        Dim n As Integer = code - 64
+        Dim s As String = ""
+        While n > 0
+            s = ChrW(65 + (n - 1) Mod 26) & s
+            n = (n - 1) \ 26
+        End While
+        Return s
     End Function
 
     Public Sub ExportToHTML()
@@ -334,6 +349,11 @@ Public Class CExport
         Try
             w = f.CreateText
         Catch ex As Exception
+            If ShowWait Then
+                fWait.Close()
+                Application.DoEvents()
+            End If
+            MsgBox(ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly)
             Exit Sub
         End Try
 
