@@ -29,7 +29,7 @@ Public Class CLogin
         End Get
     End Property
     Public Function HasPerm(ByVal sPerm As String, Optional bShowMsg As Boolean = False) As Boolean
-        If m_PermStr.Contains(sPerm) Then
+        If m_PermStr IsNot Nothing AndAlso m_PermStr.Contains(sPerm) Then
             Return True
         Else
             If bShowMsg Then MsgBox("Access denied", MsgBoxStyle.Critical)
