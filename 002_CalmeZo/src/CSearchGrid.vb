@@ -145,7 +145,9 @@ Public Class CSearchGrid
         m_SelText = CStr(Row(0))
         ' The query must return the display name first and an integer ID second.
         m_SelID = CInt(Row(1))
+        m_Active = False
         m_TxtBox.Text = m_SelText
+        m_Active = True
         m_TxtBox.SelectionStart = m_SelText.Length
         Dim e As New RowValueEventArgs(Row)
         RaiseEvent RowSelected(e)
