@@ -178,25 +178,30 @@ Public Class CVoucher
         ' When Trn is set, the save runs inside the caller's transaction and the caller must
         ' commit it; otherwise a transaction is started here and committed at the end.
         If Trn Is Nothing Then MTrn = Conn.BeginTransaction Else MTrn = Trn
-        ' A new ID is drawn within the same transaction as the inserts.
-        If Me.TransID = 0 Then TransID = GetUniqueID(Conn, MTrn, "UniqueID")
+        Try
+            ' A new ID is drawn within the same transaction as the inserts.
+            If Me.TransID = 0 Then TransID = GetUniqueID(Conn, MTrn, "UniqueID")
 
-        ' Firebird's UPDATE OR INSERT ... MATCHING (TransID) serves both new and existing
-        ' vouchers. The master's PartyID comes from the first row, so Save needs at least one row.
-        ExecuteImmediate(Conn, "Update OR Insert into AcTransMaster (TransID,TransDate,Book,TransSrc,PartyID,MatchID,CupID,TeamID,RevFlag) values (" & TransID & "," & FmtFbDate(Me.Date) & ",'" & Replace(Book, "'", "''") & "'," & TransSrc & "," & m_Rows(0).PartyID & "," & MatchID & "," & CupID & "," & TeamID & ",'Y') Matching (TransID)", MTrn)
+            ' Firebird's UPDATE OR INSERT ... MATCHING (TransID) serves both new and existing
+            ' vouchers. The master's PartyID comes from the first row, so Save needs at least one row.
+            ExecuteImmediate(Conn, "Update OR Insert into AcTransMaster (TransID,TransDate,Book,TransSrc,PartyID,MatchID,CupID,TeamID,RevFlag) values (" & TransID & "," & FmtFbDate(Me.Date) & ",'" & Replace(Book, "'", "''") & "'," & TransSrc & "," & m_Rows(0).PartyID & "," & MatchID & "," & CupID & "," & TeamID & ",'Y') Matching (TransID)", MTrn)
 
-        'Delete all the records 
-        DeleteRecords("AcTransDetail", "TransID=" & Me.TransID, MTrn)
-        Dim ndx As Integer
-        For ndx = 0 To m_Rows.Count - 1
-            ' Zero-amount rows, such as unused blank rows, are not written. SrNo keeps the list
-            ' position, so amounts 100, 0, -100 are stored as SrNo 1 and 3.
-            If m_Rows(ndx).Amount <> 0 Then
-                ExecuteImmediate(Conn, "Insert into AcTransDetail (TransID,SubID,SrNo,PartyID,Narration,Amt,EntryOK,Status,UUID,RevFlag) values (" & TransID & "," & m_Rows(ndx).SubID & "," & ndx + 1 & "," & m_Rows(ndx).PartyID & "," & FmtFBStr(m_Rows(ndx).Narration) & "," & m_Rows(ndx).Amount & ",'" & m_Rows(ndx).EntryOK & "','" & Replace(m_Rows(ndx).Status, "'", "''") & "','" & Replace(m_Rows(ndx).UUID, "'", "''") & "','Y')", MTrn)
-            End If
-        Next
+            'Delete all the records 
+            DeleteRecords("AcTransDetail", "TransID=" & Me.TransID, MTrn)
+            Dim ndx As Integer
+            For ndx = 0 To m_Rows.Count - 1
+                ' Zero-amount rows, such as unused blank rows, are not written. SrNo keeps the list
+                ' position, so amounts 100, 0, -100 are stored as SrNo 1 and 3.
+                If m_Rows(ndx).Amount <> 0 Then
+                    ExecuteImmediate(Conn, "Insert into AcTransDetail (TransID,SubID,SrNo,PartyID,Narration,Amt,EntryOK,Status,UUID,RevFlag) values (" & TransID & "," & m_Rows(ndx).SubID & "," & ndx + 1 & "," & m_Rows(ndx).PartyID & "," & FmtFBStr(m_Rows(ndx).Narration) & "," & m_Rows(ndx).Amount & ",'" & m_Rows(ndx).EntryOK & "','" & Replace(m_Rows(ndx).Status, "'", "''") & "','" & Replace(m_Rows(ndx).UUID, "'", "''") & "','Y')", MTrn)
+                End If
+            Next
 
-        If Trn Is Nothing Then MTrn.Commit()
+            If Trn Is Nothing Then MTrn.Commit()
+        Catch
+            If Trn Is Nothing Then MTrn.Rollback()
+            Throw
+        End Try
         Return True
     End Function
 
