@@ -70,6 +70,8 @@ Public Class UBtnArray
             .ForeColor = Color.White
             .ImageAlign = ContentAlignment.MiddleLeft
             .TextImageRelation = TextImageRelation.ImageBeforeText
+            .ImageList = BtnImgList
+            .ImageKey = ImgKey
         End With
         AddHandler btn.Click, AddressOf BtnClick
         ' Every show or hide of a button lays the whole strip out again, so hidden buttons leave
@@ -154,7 +156,14 @@ Public Class UBtnArray
     End Sub
 
     Public Sub ClearButtons()
-        If Not Btns Is Nothing Then Btns.Clear()
+        If Btns Is Nothing Then Return
+        For Each b As Button In Btns
+            RemoveHandler b.Click, AddressOf BtnClick
+            RemoveHandler b.VisibleChanged, AddressOf BtnVisibleChange
+            Controls.Remove(b)
+            b.Dispose()
+        Next
+        Btns.Clear()
     End Sub
 
     ''' <summary>
