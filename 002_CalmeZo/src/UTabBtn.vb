@@ -76,6 +76,8 @@ Public Class UTabBtn
 
 
     g.DrawString(m_Text, ft, brt, New Rectangle(2, 5, Me.Width, Me.Height))
+    br.Dispose()
+    ft.Dispose()
   End Sub
 
   <Browsable(True), _
