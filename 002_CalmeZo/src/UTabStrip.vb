@@ -32,6 +32,7 @@ Public Class UTabStrip
     col.Add(btn)
 
     AddHandler btn.Click, AddressOf Me.BtnClick
+    AddHandler btn.SizeChanged, AddressOf Me.BtnSizeChanged
 
     m_Active = m_Count
     SetTabs()
@@ -67,6 +68,10 @@ Public Class UTabStrip
     Next
   End Sub
 
+  Private Sub BtnSizeChanged(ByVal Sender As Object, ByVal e As EventArgs)
+    SetTabs()
+  End Sub
+
   Private Sub BtnClick(ByVal Sender As Object, ByVal e As EventArgs)
     ' The id is read back by dropping the "tb" prefix, so "tb7" gives 7.
     m_Active = Val(Sender.name.ToString.Substring(2))
@@ -81,7 +86,10 @@ Public Class UTabStrip
 
       If btn.Name = "tb" & Index Then
         Controls.Remove(btn)
+        RemoveHandler btn.Click, AddressOf Me.BtnClick
+        RemoveHandler btn.SizeChanged, AddressOf Me.BtnSizeChanged
         col.Remove(int)
+        btn.Dispose()
         ' The loop bound was fixed before col shrank.
         Exit For
       End If
@@ -98,11 +106,11 @@ Public Class UTabStrip
       Return m_Active
     End Get
     Set(ByVal value As Integer)
-      ' Values of 0 or less are ignored, and the form comes forward only for a matching tab on a
-      ' visible strip.
+      ' Values of 0 or less are ignored, and the form comes forward only for a matching tab that
+      ' has a form, on a visible strip.
       If value > 0 Then
         Activate(value)
-        If m_CurBtn IsNot Nothing AndAlso Visible Then
+        If m_CurBtn IsNot Nothing AndAlso m_CurBtn.Form IsNot Nothing AndAlso Visible Then
           m_CurBtn.Form.Activate()
         End If
       End If
