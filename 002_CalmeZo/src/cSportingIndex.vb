@@ -141,6 +141,7 @@ Public Class CSIMeeting
         hdoc.LoadHtml(s)
 
         Dim nodes As HtmlNodeCollection = hdoc.DocumentNode.SelectNodes("//li[@data-key]")
+        If nodes Is Nothing Then nodes = New HtmlNodeCollection(Nothing)
 
         Dim c As Object
 
@@ -230,7 +231,7 @@ Public Class CSIMeetings
             ' For "Name (12.3)" the character three past "(" is ".", so the name becomes "Name ";
             ' other bracketed names are skipped.
             If pos > 0 Then
-                If name.Substring(pos + 3, 1) = "." Then
+                If pos + 3 < name.Length AndAlso name.Substring(pos + 3, 1) = "." Then
                     name = name.Substring(0, pos)
                 Else
                     Continue For
