@@ -53,7 +53,7 @@ Public Class cUpdateDB
             ExecuteImmediate(Conn, "ALTER TABLE MATCHPPT ADD CONSTRAINT FK_MATCHPPT_2 FOREIGN KEY (PARTYID) REFERENCES PARTYMASTER (PARTYID)", Nothing)
         End If
         If Not TableExists(Conn, "MCOUNTER") Then
-            ExecuteImmediate(Conn, "CREATE TABLE MCOUNTER (TID INT, TDATE DATE, CONSTRAINT PK_MCOUNTER PRIMARY KEY (TID, TDATE))", Nothing)
+            ExecuteImmediate(Conn, "CREATE TABLE MCOUNTER (TID INT NOT NULL, TDATE DATE NOT NULL, CONSTRAINT PK_MCOUNTER PRIMARY KEY (TID, TDATE))", Nothing)
             ' DISTINCT is needed because the primary key (TID, TDATE) rejects repeated match/date
             ' pairs. Seeding happens only when the table is first created.
             ExecuteImmediate(Conn, "INSERT INTO MCOUNTER (TID,TDATE) SELECT DISTINCT MATCHID,MATCHDATE FROM MATCHMAIN", Nothing)
@@ -490,7 +490,7 @@ Public Class cUpdateDB
                 ' Only parties whose OBALANCE is still 0 are set, so existing balances are kept.
                 ' If a party has several TRANSSRC 9 detail rows, the first one with a nonzero AMT
                 ' sets the balance and later rows no longer match.
-                ExecuteImmediate(Conn, "UPDATE PARTYMASTER SET OBALANCE=" & R(1) & " WHERE OBALANCE=0 AND PARTYID=" & R(0), Nothing)
+                ExecuteImmediate(Conn, "UPDATE PARTYMASTER SET OBALANCE=" & Convert.ToString(R(1), System.Globalization.CultureInfo.InvariantCulture) & " WHERE OBALANCE=0 AND PARTYID=" & R(0), Nothing)
             Next
         End Using
     End Sub
