@@ -225,11 +225,7 @@ Public Class doPDF
         If font_file_list Is Nothing Then
             font_file_list = New Dictionary(Of String, String)
             Dim root_key As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine _
-                .OpenSubKey("SOFTWARE") _
-                .OpenSubKey("Microsoft") _
-                .OpenSubKey("Windows NT") _
-                .OpenSubKey("CurrentVersion") _
-                .OpenSubKey("Fonts")
+                .OpenSubKey("SOFTWARE\Microsoft\Windows NT\CurrentVersion\Fonts")
 
             Dim font_filename As String
             Dim bracket_index As Int32
@@ -243,9 +239,10 @@ Public Class doPDF
                 End If
 
                 If Not String.IsNullOrEmpty(font_filename) Then
-                    font_file_list.Add(font_name, font_filename)
+                    font_file_list(font_name) = font_filename
                 End If
             Next
+            root_key.Close()
         End If
 
         ' A name not in the list throws KeyNotFoundException.
