@@ -194,7 +194,7 @@ Public Class fCashBook
         Using pg As New CPrintGrid : With pg
 
             .Vars.Add("Title", Me.Text)
-            .Vars.Add("LTitle1", "Period: ")
+            .Vars.Add("LTitle1", "Period: " + m_Date1.ToString("dd/MM/yyyy") + " to " + m_Date2.ToString("dd/MM/yyyy"))
             .Vars.Add("LTitle2", "Cash In Hand: " + lblTotal.Text)
             .CheckTotalCol = GCol.Account
             .PrintGrid(Grid, Preview)
@@ -212,6 +212,7 @@ Public Class fCashBook
             m_Date2 = fp.Date2
             RefreshGrid()
         End If
+        fp.Dispose()
         lblFromDt.Text = m_Date1
         lblToDt.Text = m_Date2
     End Sub
