@@ -157,6 +157,8 @@ Public Class fCompMaster
         ElseIf String.IsNullOrEmpty(txtCompCode.Text) Then
             txtCompCode.Enabled = e.Enable
 
+        Else
+            txtCompCode.Enabled = False
         End If
     End Sub
 
