@@ -128,11 +128,12 @@ Public Class fCup
             ' Deleting a cup that has entries needs both a Yes and a second login. A No or a
             ' failed login cancels the delete.
             If MsgBox("Entries found for this Cup. Do you want to delete ?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
-                Dim fL2 As New fLogin2
-                fL2.EPPMode = True
-                If fL2.ShowDialog <> Windows.Forms.DialogResult.OK Then
-                    e.Cancel = True : Exit Sub
-                End If
+                Using fL2 As New fLogin2
+                    fL2.EPPMode = True
+                    If fL2.ShowDialog <> Windows.Forms.DialogResult.OK Then
+                        e.Cancel = True : Exit Sub
+                    End If
+                End Using
             Else
                 e.Cancel = True : Exit Sub
             End If
