@@ -280,6 +280,7 @@ Public Class fCupPSummary
     End Sub
     Private Sub Grid_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles Grid.CellDoubleClick
         If e.RowIndex = -1 Then Exit Sub
+        If Grid.Rows(e.RowIndex).Cells(1).Tag Is Nothing Then Exit Sub
         Dim F As New fCupPartyBets
         F.CupID = Me.CupID
         ' Only party rows set Cells(1).Tag. Heading, blank and total rows leave it empty.
