@@ -19,10 +19,12 @@ Public Class fCupSummary
             xFrm.CupMode = True
             xFrm.DeclaredOnly = True
             If xFrm.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then
+                xFrm.Dispose()
                 Exit Sub
             End If
             CupID = xFrm.CupID
             xFrm.Close()
+            xFrm.Dispose()
         Else
             Dim xCup As New CCup(CupID)
             If xCup.dRow Is Nothing Then Me.Close() : Exit Sub
