@@ -40,44 +40,50 @@ Public Class fDelData
             ' Balance reads, deletes and new vouchers share this transaction and become visible
             ' together only at the commit.
             Dim Trn As FbTransaction = Conn.BeginTransaction
-            If MsgBox("Do you want save Oppning Balance: " & txtDate1.Text, MsgBoxStyle.YesNo + MsgBoxStyle.Critical + MsgBoxStyle.Question) = MsgBoxResult.Yes Then
-                ' Must run before the deletes below because it sums the same vouchers they remove.
-                ' When the user answers No, the table stays empty and no opening balances change.
-                FillTable(Conn, "Select a.PartyID,sum(a.Amt) as Bal,m.OBal_TransID from (AcTransDetail a Inner Join AcTransMaster b on a.TransID=b.TransID) Inner Join PartyMaster m on a.PartyID=m.PartyID Where b.TransDate<=" & FmtFbDate(lastDate) & " Group by a.PartyID,m.OBal_TransID", dtDelAcc, Trn)
-            End If
-            ' Child rows go first in each group, because their filter selects through the master
-            ' table, which must still hold the rows being purged.
-            DeleteRecords("AcTransDetail", "TransID in (Select distinct TransID from AcTransMaster where TransDate<=" & FmtFbDate(lastDate) & " )", Trn)
-            DeleteRecords("AcTransMaster", "TransDate<=" & FmtFbDate(lastDate), Trn)
+            Try
+                If MsgBox("Do you want save Oppning Balance: " & txtDate1.Text, MsgBoxStyle.YesNo + MsgBoxStyle.Critical + MsgBoxStyle.Question) = MsgBoxResult.Yes Then
+                    ' Must run before the deletes below because it sums the same vouchers they remove.
+                    ' When the user answers No, the table stays empty and no opening balances change.
+                    FillTable(Conn, "Select a.PartyID,sum(a.Amt) as Bal,m.OBal_TransID from (AcTransDetail a Inner Join AcTransMaster b on a.TransID=b.TransID) Inner Join PartyMaster m on a.PartyID=m.PartyID Where b.TransDate<=" & FmtFbDate(lastDate) & " Group by a.PartyID,m.OBal_TransID", dtDelAcc, Trn)
+                End If
+                ' Child rows go first in each group, because their filter selects through the master
+                ' table, which must still hold the rows being purged.
+                DeleteRecords("AcTransDetail", "TransID in (Select distinct TransID from AcTransMaster where TransDate<=" & FmtFbDate(lastDate) & " )", Trn)
+                DeleteRecords("AcTransMaster", "TransDate<=" & FmtFbDate(lastDate), Trn)
 
-            ' Every match-related table is filtered through MatchMain, so MatchMain is deleted
-            ' last.
-            DeleteRecords("SessionTrans", "MatchID in (Select Distinct MatchID from MatchMain where MatchDate<=" & FmtFbDate(lastDate) & ")", Trn)
-            DeleteRecords("SessionMain", "MatchID in (Select Distinct MatchID from MatchMain where MatchDate<=" & FmtFbDate(lastDate) & ")", Trn)
+                ' Every match-related table is filtered through MatchMain, so MatchMain is deleted
+                ' last.
+                DeleteRecords("SessionTrans", "MatchID in (Select Distinct MatchID from MatchMain where MatchDate<=" & FmtFbDate(lastDate) & ")", Trn)
+                DeleteRecords("SessionMain", "MatchID in (Select Distinct MatchID from MatchMain where MatchDate<=" & FmtFbDate(lastDate) & ")", Trn)
 
-            DeleteRecords("KhaddaTrans", "MatchID in (Select Distinct MatchID from MatchMain where MatchDate<=" & FmtFbDate(lastDate) & ")", Trn)
-            DeleteRecords("KhaddaMain", "MatchID in (Select Distinct MatchID from MatchMain where MatchDate<=" & FmtFbDate(lastDate) & ")", Trn)
+                DeleteRecords("KhaddaTrans", "MatchID in (Select Distinct MatchID from MatchMain where MatchDate<=" & FmtFbDate(lastDate) & ")", Trn)
+                DeleteRecords("KhaddaMain", "MatchID in (Select Distinct MatchID from MatchMain where MatchDate<=" & FmtFbDate(lastDate) & ")", Trn)
 
-            DeleteRecords("PlayerTrans", "MatchID in (Select Distinct MatchID from MatchMain where MatchDate<=" & FmtFbDate(lastDate) & ")", Trn)
-            DeleteRecords("PlayerMain", "MatchID in (Select Distinct MatchID from MatchMain where MatchDate<=" & FmtFbDate(lastDate) & ")", Trn)
+                DeleteRecords("PlayerTrans", "MatchID in (Select Distinct MatchID from MatchMain where MatchDate<=" & FmtFbDate(lastDate) & ")", Trn)
+                DeleteRecords("PlayerMain", "MatchID in (Select Distinct MatchID from MatchMain where MatchDate<=" & FmtFbDate(lastDate) & ")", Trn)
 
-            DeleteRecords("MeterTrans", "MatchID in (Select Distinct MatchID from MatchMain where MatchDate<=" & FmtFbDate(lastDate) & ")", Trn)
-            DeleteRecords("MeterMain", "MatchID in (Select Distinct MatchID from MatchMain where MatchDate<=" & FmtFbDate(lastDate) & ")", Trn)
+                DeleteRecords("MeterTrans", "MatchID in (Select Distinct MatchID from MatchMain where MatchDate<=" & FmtFbDate(lastDate) & ")", Trn)
+                DeleteRecords("MeterMain", "MatchID in (Select Distinct MatchID from MatchMain where MatchDate<=" & FmtFbDate(lastDate) & ")", Trn)
 
-            DeleteRecords("MatchTrans", "MatchID in (Select Distinct MatchID from MatchMain where MatchDate<=" & FmtFbDate(lastDate) & ")", Trn)
-            DeleteRecords("MatchPPT", "MatchID in (Select Distinct MatchID from MatchMain where MatchDate<=" & FmtFbDate(lastDate) & ")", Trn)
-            DeleteRecords("MatchMain", "MatchDate<=" & FmtFbDate(lastDate), Trn)
+                DeleteRecords("MatchTrans", "MatchID in (Select Distinct MatchID from MatchMain where MatchDate<=" & FmtFbDate(lastDate) & ")", Trn)
+                DeleteRecords("MatchPPT", "MatchID in (Select Distinct MatchID from MatchMain where MatchDate<=" & FmtFbDate(lastDate) & ")", Trn)
+                DeleteRecords("MatchMain", "MatchDate<=" & FmtFbDate(lastDate), Trn)
 
-            DeleteRecords("CupTrans", "CupID in (Select Distinct CupID from CupMain where CupDate<=" & FmtFbDate(lastDate) & ")", Trn)
-            DeleteRecords("CupDeclare", "CupID in (Select Distinct CupID from CupMain where CupDate<=" & FmtFbDate(lastDate) & ")", Trn)
-            DeleteRecords("CupMain", "CupDate<=" & FmtFbDate(lastDate), Trn)
+                DeleteRecords("CupTrans", "CupID in (Select Distinct CupID from CupMain where CupDate<=" & FmtFbDate(lastDate) & ")", Trn)
+                DeleteRecords("CupDeclare", "CupID in (Select Distinct CupID from CupMain where CupDate<=" & FmtFbDate(lastDate) & ")", Trn)
+                DeleteRecords("CupMain", "CupDate<=" & FmtFbDate(lastDate), Trn)
 
-            ' Runs after the deletes so the new vouchers, always dated on or before the cutoff,
-            ' are not purged with the old ones.
-            UpdateOpeningBalances(dtDelAcc, Trn)
+                ' Runs after the deletes so the new vouchers, always dated on or before the cutoff,
+                ' are not purged with the old ones.
+                UpdateOpeningBalances(dtDelAcc, Trn)
 
 
-            Trn.Commit()
+                Trn.Commit()
+            Catch
+                Trn.Rollback()
+                fLoading.Close()
+                Throw
+            End Try
             fLoading.Close()
             MsgBox("Complete")
             Me.Close()
@@ -101,6 +107,8 @@ Public Class fDelData
             If OBAmt = 0 Then
                 If objV.[New] = False Then
                     objV.Delete()
+                End If
+                If OBCode <> 0 Then
                     ExecuteImmediate(Conn, "Update PartyMaster set OBal_TransID=Null,REVFLAG='Y' where PartyID=" & PartyCode, trn)
                     OBCode = 0
                 End If
