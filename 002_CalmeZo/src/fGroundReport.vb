@@ -25,6 +25,7 @@ Public Class fGroundReport
                 Catch ex As Exception
                 End Try
             End If
+            f.Dispose()
         End If
     End Sub
     ''' <summary>
@@ -159,6 +160,7 @@ Public Class fGroundReport
             Me.lblGround.Text = m_Ground
             RefreshGrid()
         End If
+        f.Dispose()
     End Sub
     Private Sub uba1_Click(ByVal sender As Object, ByVal e As UBAClickEventArgs) Handles uba1.Click
         Select Case e.Key
