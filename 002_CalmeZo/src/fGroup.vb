@@ -67,7 +67,7 @@ Public Class fGroup
         End If
 
         If GroupType = 1 Then
-            Dim lSql As String = "SELECT GROUPID FROM GROUPMASTER WHERE GROUPNAME='DEFAULT'"
+            Dim lSql As String = "SELECT GROUPID FROM GROUPMASTER WHERE GROUPNAME='DEFAULT' AND GROUPTYPE=1"
             Dim lGroup As Integer = CInt(GetQryResultN(mMain.Conn, lSql, Nothing))
 
             ' Parties are moved to the group named DEFAULT before this group is deleted, so none
