@@ -21,7 +21,7 @@ Public Class fLogin2
         If AllowEPP Then
             m_EPP = Cfg("EPP")
             If m_EPP = "" Then
-                m_EPP = "EPP-PASSWORD"
+                AllowEPP = False
             End If
         ElseIf EPPMode Then
             m_CPP = Cfg("EPP")
@@ -56,13 +56,13 @@ Public Class fLogin2
                 Me.Close()
                 MsgBox("Your password has been successfully changed.", MsgBoxStyle.Information)
             End If
-        ElseIf AllowEPP AndAlso txtPwd.Text.ToUpper = m_EPP Then
+        ElseIf AllowEPP AndAlso txtPwd.Text.ToUpper = m_EPP.ToUpper Then
             EPPMode = True
             DialogResult = Windows.Forms.DialogResult.OK
             Close()
         Else
             m_Tries += 1
-            If txtPwd.Text.ToUpper = m_CPP.ToUpper Or txtPwd.Text.ToUpper = "MASTER-PASSWORD" Then
+            If txtPwd.Text.ToUpper = m_CPP.ToUpper Then
                 DialogResult = Windows.Forms.DialogResult.OK
                 Close()
             Else
