@@ -78,6 +78,7 @@ Partial Public Class fMatchBets
                 lblTeam3.Text = ""
                 lblTeam23.Text = ""
                 Grid.Columns(10).Visible = False
+                PGrid.Columns(3).Visible = False
                 MatchTrans.TestMatch = False
             End If
             cmbDay.SelectedIndex = 0
