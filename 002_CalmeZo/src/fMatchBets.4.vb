@@ -146,32 +146,37 @@ Partial Public Class fMatchBets
         'generate transaction id
         Dim ID As Integer
         ID = m_TransID
-        If ID = 0 Then
-            ' Firebird generator values are not given back on rollback, so a failed save leaves a
-            ' gap in TRANSID.
-            ID = GetQryResultN(Conn, "SELECT GEN_ID( TransID, 1 ) FROM RDB$DATABASE", Trans)
-            TransStatus = "N"
-        Else
-            TransStatus = "M"
+        Try
+            If ID = 0 Then
+                ' Firebird generator values are not given back on rollback, so a failed save leaves a
+                ' gap in TRANSID.
+                ID = GetQryResultN(Conn, "SELECT GEN_ID( TransID, 1 ) FROM RDB$DATABASE", Trans)
+                TransStatus = "N"
+            Else
+                TransStatus = "M"
 
-            Using rst As New DataTable
-                FillTable(Conn, "SELECT * FROM MATCHTRANS WHERE TRANSID=" & m_TransID, rst, Trans)
-                Dim dRow As DataRow
-                For Each dRow In rst.Rows
-                    ' The stored EdStatus is kept, and a letter is added for each changed field: P
-                    ' party, T team, L LK, R rate, A shown amount.
-                    EditStatus = eNull(dRow("EdStatus"))
-                    If Not m_DontUpdateEdStatus Then
-                        If dRow("PartyID") <> m_PartyID Then EditStatus &= "P"
-                        If dRow("TeamID") <> iTeamID Then EditStatus &= "T"
-                        If dRow("LK") <> txtLK.Text Then EditStatus &= "L"
-                        If dRow("Rate") <> Val(txtRate.Text) Then EditStatus &= "R"
-                        If dRow("Amt_Show") <> Val(txtAmount.Text) Then EditStatus &= "A"
-                    End If
-                Next
-            End Using
-            EditStatus = RemoveDupChar(EditStatus)
-        End If
+                Using rst As New DataTable
+                    FillTable(Conn, "SELECT * FROM MATCHTRANS WHERE TRANSID=" & m_TransID, rst, Trans)
+                    Dim dRow As DataRow
+                    For Each dRow In rst.Rows
+                        ' The stored EdStatus is kept, and a letter is added for each changed field: P
+                        ' party, T team, L LK, R rate, A shown amount.
+                        EditStatus = eNull(dRow("EdStatus"))
+                        If Not m_DontUpdateEdStatus Then
+                            If dRow("PartyID") <> m_PartyID Then EditStatus &= "P"
+                            If dRow("TeamID") <> iTeamID Then EditStatus &= "T"
+                            If dRow("LK") <> txtLK.Text Then EditStatus &= "L"
+                            If dRow("Rate") <> Val(txtRate.Text) Then EditStatus &= "R"
+                            If dRow("Amt_Show") <> Val(txtAmount.Text) Then EditStatus &= "A"
+                        End If
+                    Next
+                End Using
+                EditStatus = RemoveDupChar(EditStatus)
+            End If
+        Catch
+            Trans.Rollback()
+            Throw
+        End Try
 
         Dim BetAmt As Decimal
         Dim Amt1 As Decimal
