@@ -355,7 +355,7 @@ jump2:
                 End With
             Next
 
-            qry = "Select Sum(a.Amt1_Show),Sum(a.Amt2_Show),Sum(a.Amt3_Show),Sum(a.Amt1),Sum(a.Amt2),Sum(a.Amt3) from MatchTrans a Inner Join PartyMaster p on a.PartyID=p.PartyID where a.MatchID=" & m_MatchID & "  and (p.Status is Null or p.Status<>'D')"
+            qry = "Select Sum(a.Amt1_Show),Sum(a.Amt2_Show),Sum(a.Amt3_Show),Sum(a.Amt1),Sum(a.Amt2),Sum(a.Amt3) from MatchTrans a Inner Join PartyMaster p on a.PartyID=p.PartyID where a.MatchID=" & m_MatchID & " and (a.Status is Null or a.Status<>'D') and (p.Status is Null or p.Status<>'D')"
             If Me.cmbBookNo.SelectedIndex > 0 Then qry &= " and a.BookNo=" & Val(Me.cmbBookNo.Text)
             If chkCutting.Checked Or cutting Then qry &= " and p.Party_Type='C'"
             mProc2.FillTable(mMain.Conn, qry, mt2)
@@ -389,6 +389,8 @@ jump2:
                     lblTeam22.Text = mMain.FmtAmtC(0 - mProc2.eNullN(mt2.Rows(0)(4)))
                 End If
 
+                If MatchTrans.TestMatch Then k3 = 0 - (mProc2.eNullN(mt2.Rows(0)(2)) + L3)
+
                 ' Each profit-rate party shows its Profit_Rate percent of the team result, so 20
                 ' percent of -5300 is -1060. Cell colours follow the sign of the team total.
                 For i1 = 1 To PJ
@@ -399,7 +401,6 @@ jump2:
                 Next
 
                 If MatchTrans.TestMatch Then
-                    k3 = 0 - (mProc2.eNullN(mt2.Rows(0)(2)) + L3)
                     lblTeam3.Text = mMain.FmtAmtC(k3)
                     lblTeamName3.BackColor = mMain.GetAmtColor(k3)
 
