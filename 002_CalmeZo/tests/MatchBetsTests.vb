@@ -91,6 +91,14 @@ Public Class MatchBetsTests
         Dim C As Integer = NewID()
         Exec("INSERT INTO PARTYMASTER (PARTYID,PARTY,TYPEID,GROUPID,STATUS) VALUES (@p0,'TrfTo',1,101,'R')", C)
         Exec("UPDATE PARTYMASTER SET TRFACTO=@p0 WHERE PARTYID=@p1", C, B)
+        ' Two empty rows of a party with its own patti, from before SELF_PATTI_PER was kept: its
+        ' patti chain moves up one level, once for the party and not once a row.
+        Dim S As Integer = NewID()
+        Exec("INSERT INTO PARTYMASTER (PARTYID,PARTY,TYPEID,GROUPID,STATUS) VALUES (@p0,'Self',1,101,'R')", S)
+        For I As Integer = 1 To 2
+            Exec("INSERT INTO MATCHTRANS (TRANSID,MATCHID,TEAMID,PARTYID,MATCHDAY,RATE,AMOUNT,LK,AMT1,AMT2,AMT3,COMM,STATUS,HIDDENROW,UNDERPARTYID,PATTI_PER,UNDERPARTYID2,PATTI_PER2,UNDERPARTYID3,PATTI_PER3) " &
+                 "SELECT FIRST 1 @p0,MATCHID,TEAMID,@p1,1,0,0,'L',0,0,0,0,'N','N',@p1,10,@p2,20,@p2,30 FROM MATCHTRANS WHERE PARTYID=@p2", NewID(), S, A)
+        Next
         Using Answering(Sub(d) If TypeOf d Is fMDeclare Then CType(d, fMDeclare).btnTeam1.PerformClick() Else d.DialogResult = DialogResult.Yes)
             CallPrivate("DeclareMatch")
         End Using
@@ -102,6 +110,7 @@ Public Class MatchBetsTests
         Assert.Equal(-500D, Ledger(C, M))
         Assert.Equal(1100D, CDec(TestDb.Scalar("SELECT SUM(D.AMT) FROM ACTRANSDETAIL D INNER JOIN ACTRANSMASTER T ON D.TRANSID=T.TRANSID WHERE T.TRANSSRC=6 AND T.MATCHID=" & M)))
         Assert.False(F.btnAdd.Enabled)
+        Assert.Equal(2, TestDb.Scalar("SELECT COUNT(*) FROM MATCHTRANS WHERE PARTYID=" & S & " AND SELF_PATTI_PER=10 AND PATTI_PER=20 AND PATTI_PER2=30"))
 
         CallPrivate("UndeclareMatch", True)
         Assert.Equal("N", TestDb.Scalar("SELECT DECLARED FROM MATCHMAIN WHERE MATCHID=" & M))
