@@ -27,8 +27,9 @@ Public Class fMatchTrans
             Dim f As New fSelectMatch
 
             If f.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
-                MatchID = f.MatchID : f.Close()
+                MatchID = f.MatchID : f.Close() : f.Dispose()
             Else
+                f.Dispose()
                 ' Cancelling the picker closes the form, and Return stops any setup running on a
                 ' form with no match.
                 Try : Me.Close() : Catch ex As Exception : End Try : Return
