@@ -128,7 +128,7 @@ Public Class fPMSummary
     End Sub
     Private Sub Grid_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles Grid.CellDoubleClick
         ' A header double-click reports row -1.
-        If e.RowIndex = -1 Then Exit Sub
+        If e.RowIndex = -1 OrElse Grid.Rows(e.RowIndex).Cells(1).Tag Is Nothing Then Exit Sub
         Dim frm As New fPartyMatchBets
         frm.MatchID = Me.MatchID
         frm.PartyID = Grid.Rows(e.RowIndex).Cells(1).Tag
