@@ -267,7 +267,7 @@ Public Class fPartyBalances
         ' Index 3 ("All") adds no status condition.
         Select Case Me.cmbStatus.SelectedIndex
             Case 0
-                where = where & " and p.Status not in ('S','H')"
+                where = where & " and (p.Status is null or p.Status not in ('S','H'))"
             Case 1
                 where = where & " and p.Status='S'"
             Case 2
@@ -343,7 +343,19 @@ Public Class fPartyBalances
     ''' by a subtotal row.
     ''' </summary>
     Private Sub RefreshGrid4Col(ByVal iPart As Integer)
-        Dim where As String = ""
+        Dim where As String = "p.TypeID=" & Me.TypeID
+
+        If TypeID = 1 Then
+            If mMain.Cfg("ShowPatnres") = "" Then mMain.Cfg("ShowPatnres") = CStr(0)
+
+            If mMain.Cfg("ShowPatnres") = CInt(1) Then
+                where = "p.TypeID in (" & CInt(1) & "," & CInt(2) & ")"
+            End If
+
+            If Me.cmbPartner.SelectedIndex < cmbPartner.Items.Count - 1 Then
+                where = where & " and p.PartnerID=" & Me.cmbPartner.SelectedItem.ItemData
+            End If
+        End If
 
         If TypeID = 1 AndAlso Me.cmbGroups.SelectedIndex < cmbGroups.Items.Count - 1 Then
             where = where & " and p.GroupID=" & cmbGroups.SelectedItem.itemdata
@@ -357,10 +369,11 @@ Public Class fPartyBalances
 
         Select Case Me.cmbStatus.SelectedIndex
             Case 0
-                where = where & " and p.Status<>'S'"
+                where = where & " and (p.Status is null or p.Status<>'S')"
             Case 1
                 where = where & " and p.Status='S'"
             Case 2
+                where = where & " and p.Status='H'"
         End Select
 
         Dim Dt As New Data.DataTable
@@ -368,7 +381,7 @@ Public Class fPartyBalances
 
         Try
             Qry = "Select a.PartyID,p.Party,p.City,a.CBal from ( Select a1.PartyID,Sum(a1.Amt) as CBal from AcTransDetail a1 Inner Join AcTransMaster a2 on a1.TransID=a2.TransID where a2.TransDate<=" & FmtFbDate(m_Date2) & " group by a1.PartyID) a " & _
-                "Inner Join PartyMaster p on a.PartyID=p.PartyID where p.TypeID=" & TypeID & where & " order by p.Party"
+                "Inner Join PartyMaster p on a.PartyID=p.PartyID where " & where & " order by p.Party"
 
             FillTable(mMain.Conn, Qry, Dt, Nothing)
 
@@ -463,13 +476,13 @@ Public Class fPartyBalances
         If m_5Col Then
             If e.ColumnIndex <= 2 Then
                 iPartyID = Val(Me.Grid.Rows(e.RowIndex).Cells(1).Tag)
-            ElseIf e.ColumnIndex > 12 Then
+            ElseIf e.ColumnIndex >= 12 Then
                 iPartyID = Val(Me.Grid.Rows(e.RowIndex).Cells(13).Tag)
-            ElseIf e.ColumnIndex > 9 Then
+            ElseIf e.ColumnIndex >= 9 Then
                 iPartyID = Val(Me.Grid.Rows(e.RowIndex).Cells(10).Tag)
-            ElseIf e.ColumnIndex > 6 Then
+            ElseIf e.ColumnIndex >= 6 Then
                 iPartyID = Val(Me.Grid.Rows(e.RowIndex).Cells(7).Tag)
-            ElseIf e.ColumnIndex > 3 Then
+            ElseIf e.ColumnIndex >= 3 Then
                 iPartyID = Val(Me.Grid.Rows(e.RowIndex).Cells(4).Tag)
             End If
         End If

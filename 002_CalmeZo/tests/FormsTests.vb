@@ -36,6 +36,8 @@ Public Class FormsTests
         Dim P As Integer = NewParty("LEDGER " & NewID())
         Voucher(P, #4/1/2024#, 500, "PAID")
         Voucher(P, #4/2/2024#, -200, "RECEIVED")
+        Dim Q As Integer = NewParty("LEDGER " & P & " B")
+        Voucher(Q, #4/1/2024#, 100, "PAID")
         Dim B As New fPartyBalances With {.TypeID = eTypes.Party, .MdiParent = MasterTests.Main()}
         B.Show()
         Dim Row As Integer = B.Grid.Rows.Cast(Of DataGridViewRow).First(Function(r) Val(r.Cells(1).Tag) = P).Index
@@ -46,6 +48,13 @@ Public Class FormsTests
         Assert.Equal(FmtAmt(200), L.Grid.Rows(2).Cells(3).Value)
         Assert.Equal(FmtBal(300), L.Grid.Rows(2).Cells(4).Value)
         Assert.Equal(FmtBal(300), L.lblTotal.Text)
+
+        ' Five parties a row: P and Q sort next to each other, so one of them is in a later slot,
+        ' whose serial number opens that party and not the one before it.
+        B.uba1("5Columns").PerformClick()
+        Dim Cell As DataGridViewCell = B.Grid.Rows.Cast(Of DataGridViewRow).SelectMany(Function(r) r.Cells.Cast(Of DataGridViewCell)).First(Function(c) c.ColumnIndex > 1 AndAlso c.ColumnIndex Mod 3 = 1 AndAlso (Val(c.Tag) = P OrElse Val(c.Tag) = Q))
+        CallPrivate(B, "Grid_CellDoubleClick", B.Grid, New DataGridViewCellEventArgs(Cell.ColumnIndex - 1, Cell.RowIndex))
+        Assert.Equal(CInt(Val(Cell.Tag)), Application.OpenForms.OfType(Of fPartyLedger).Last().PartyID)
     End Sub
 
     ''' <summary>
