@@ -14,6 +14,7 @@ Public Class fPartyLimitReport
         ' Without permission the form closes before its buttons or form info are set up.
         If Not mMain.mUser.HasPerm("RMAT.V", True) Then Me.Close() : Exit Sub
         FI = New CFormInfo(Me.Text, Me)
+        Me.KeyPreview = True
         With Me.uba1
             .AddStdButton("Print")
             .AddStdButton("Preview")
