@@ -135,8 +135,8 @@ Public Class fPartyProfitLoss
 
                     For iCol = 2 To 4
                         ' Totals are re-read from the formatted text. "#0.00" has no thousands
-                        ' separator, so Val reads it back whole.
-                        cTotal(iCol) += Val(.Cells(iCol).Value)
+                        ' separator, so CDec reads it back whole.
+                        cTotal(iCol) += CDec(.Cells(iCol).Value)
                     Next
                     ' Profit is the negative of each party's net, so parties owed money lower it:
                     ' a net of 500.00 gives -500.00, a net of -300.00 gives +300.00.
@@ -174,20 +174,21 @@ Public Class fPartyProfitLoss
         End Using
     End Sub
     Private Sub Period()
-        Dim f As New fGetDate
-        ' MinValue means no period has been picked yet, so the dialog offers the last year up to
-        ' today.
-        If Date1 = Date.MinValue Then
-            f.Date1 = Now.AddYears(-1).Date
-            f.Date2 = Now.Date
-        Else
-            f.Date1 = Date1
-            f.Date2 = Date2
-        End If
-        If f.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
-        Date1 = f.Date1
-        Date2 = f.Date2
-        Call RefreshGrid()
+        Using f As New fGetDate
+            ' MinValue means no period has been picked yet, so the dialog offers the last year up
+            ' to today.
+            If Date1 = Date.MinValue Then
+                f.Date1 = Now.AddYears(-1).Date
+                f.Date2 = Now.Date
+            Else
+                f.Date1 = Date1
+                f.Date2 = Date2
+            End If
+            If f.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
+            Date1 = f.Date1
+            Date2 = f.Date2
+            Call RefreshGrid()
+        End Using
     End Sub
 
     Private Sub cmbGroups_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbGroups.SelectedIndexChanged
