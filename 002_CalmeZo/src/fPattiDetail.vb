@@ -141,6 +141,8 @@ Public Class fPattiDetail
             ' Clear rows
             '
             .Rows.Clear()
+            .Columns(7).Visible = False
+            .Columns(8).Visible = False
 
             '
             ' Traverse thru array of MatchIDs
@@ -166,6 +168,7 @@ Public Class fPattiDetail
                     .DefaultCellStyle.Font = mMain.StdColors.Font12Bold
                     .DefaultCellStyle.BackColor = mMain.StdColors.SubTotal
 
+                    .Cells(0).Tag = MtchID
                     Using q As New CMatch(MtchID)
                         .Cells(1).Value = q.MatchName
                     End Using
@@ -202,7 +205,7 @@ Public Class fPattiDetail
                         Row = .Rows.Add()
                         With .Rows(Row)
                             ' The Tag holds the PartyID read on double-click. Match header and
-                            ' total rows get no Tag, and CInt of Nothing gives 0.
+                            ' total rows get no Tag in this cell, and CInt of Nothing gives 0.
                             .Cells(1).Tag = dr("PartyID")
                             .Cells(0).Value = Sno
                             .Cells(1).Value = dr("Party")
@@ -357,13 +360,13 @@ Public Class fPattiDetail
                         ' transfers 250 gives 1,250.
                         .Cells(10).Value = mMain.FmtAmt(TotPatti + TotComms)
 
-                        ' The Player and Khadda transfer columns are hidden when their total for
-                        ' this match is zero.
-                        If TotTPComm = 0 Then
-                            Grid.Columns(7).Visible = False
+                        ' The Player and Khadda transfer columns are shown when their total for
+                        ' any displayed match is nonzero.
+                        If TotTPComm <> 0 Then
+                            Grid.Columns(7).Visible = True
                         End If
-                        If TotTKComm = 0 Then
-                            Grid.Columns(8).Visible = False
+                        If TotTKComm <> 0 Then
+                            Grid.Columns(8).Visible = True
                         End If
                     End With
                 End With
@@ -375,10 +378,14 @@ Public Class fPattiDetail
 
     Private Sub Grid_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles Grid.CellDoubleClick
         If e.RowIndex <> -1 Then
-            ' Opens session bet details for the clicked row's party under Me.MatchID, passing Runs
-            ' through.
+            ' Opens session bet details for the clicked row's party under the match of the block
+            ' it belongs to, passing Runs through.
+            Dim r As Integer = e.RowIndex
+            Do While r > 0 AndAlso Me.Grid.Rows(r).Cells(0).Tag Is Nothing
+                r -= 1
+            Loop
             With New fBetDetails()
-                .MatchID = Me.MatchID
+                .MatchID = CInt(Me.Grid.Rows(r).Cells(0).Tag)
                 .PartyID = CInt(Me.Grid.Rows(e.RowIndex).Cells(1).Tag)
                 .Runs = Me.Runs
                 .BetMode = fBetDetails.enBetMode.Session
