@@ -193,7 +193,8 @@ Public Class fPlayerSummary2
     Private Sub cmbInnings_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbInnings.SelectedIndexChanged
         If cmbInnings.Visible Then RefreshGrid()
     End Sub
-    Private Sub Grid_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Grid_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Grid.DoubleClick
+        If Grid.CurrentRow Is Nothing OrElse Grid.CurrentRow.Cells(1).Tag Is Nothing Then Exit Sub
         Dim F As New fBetDetails
         F.BetMode = fBetDetails.enBetMode.Player
         F.PartyID = CInt(Val(Grid.CurrentRow.Cells(1).Tag))
