@@ -26,7 +26,13 @@ Public Class fSchedule
     Private Sub DownloadData()
         If String.IsNullOrEmpty(mMain.App_Portal) Then mMain.GetAppPortal()
         wc = New System.Net.WebClient
-        Dim data As String = wc.DownloadString(mMain.App_Portal & "/cbl/sch.php?do=sch")
+        Dim data As String = ""
+        Try
+            data = wc.DownloadString(mMain.App_Portal & "/cbl/sch.php?do=sch")
+        Catch ex As System.Net.WebException
+            wc = Nothing
+            Exit Sub
+        End Try
         ' Drop one leading line break so the "ok:|" prefix check can match.
         If data.StartsWith(vbCrLf) Then
             data = data.Substring(2)
