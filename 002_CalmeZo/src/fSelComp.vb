@@ -26,12 +26,14 @@ Public Class fSelComp
             CompCode = ""
             Dim sql As String = "INSERT INTO COMPMASTER (COMPID,COMPNAME,COMPCITY,COMPCODE) VALUES (101,'CALMEZO','','')"
             ExecuteImmediate(conn2, sql, Nothing)
+            conn2.Close()
             Return True
         ElseIf cnt = 1 Then
             ' SubItems(2) is the zero-width ID column and SubItems(3) is Code, as filled in
             ' RefreshList.
             CompID = lv1.Items(0).SubItems(2).Text
             CompCode = lv1.Items(0).SubItems(3).Text
+            conn2.Close()
             Return True
         End If
 
