@@ -12,6 +12,7 @@ Public Class fSelReport
 
     End Sub
     Private Sub fSelReport_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Me.KeyPreview = True
         ' Names are comma-separated. An empty string still yields one button with blank text.
         Dim ary = RepNames.Split(",")
         Dim i, iTop As Int32
