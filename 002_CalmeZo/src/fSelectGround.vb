@@ -71,7 +71,7 @@ Public Class fSelectGround
     Private Sub Grid_CellDoubleClick(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles Grid.CellDoubleClick
         uba1.Item("Select").PerformClick()
     End Sub
-    Private Sub Grid_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
+    Private Sub Grid_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles Grid.KeyDown
         If e.KeyCode = Keys.Enter Then
             uba1.Item("Select").PerformClick()
         End If
