@@ -71,14 +71,16 @@ Public Class fSelectMatchMulti
                 ' Choose is 1-based: MatchType 1 shows "One Day" and 4 shows "T-10". Any other
                 ' value gives Nothing.
                 lvItem.SubItems.Add(Choose(r.item("MatchType"), "One Day", "Twenty-20", "Test Match", "T-10"))
-                ' Win_Team 1 names Team1, 2 names Team2 and 3 means a draw. Other values add no
-                ' Won By cell for this row.
+                ' Win_Team 1 names Team1, 2 names Team2 and 3 means a draw. Other values add an
+                ' empty Won By cell for this row.
                 If eNullN(r.Item("wb")) = 1 Then
                     lvItem.SubItems.Add(r.Item("T1"))
                 ElseIf eNullN(r.Item("wb")) = 2 Then
                     lvItem.SubItems.Add(r.Item("T2"))
                 ElseIf eNullN(r.Item("wb")) = 3 Then
                     lvItem.SubItems.Add("DRAW")
+                Else
+                    lvItem.SubItems.Add("")
                 End If
 
                 lvItem.SubItems.Add(r.item("Ground"))
@@ -117,14 +119,15 @@ Public Class fSelectMatchMulti
     End Sub
 
     Private Sub Period()
-        Dim f As New fGetDate
-        f.Date1 = m_Date1
-        f.Date2 = m_Date2
-        If f.ShowDialog = Windows.Forms.DialogResult.OK Then
-            m_Date1 = f.Date1
-            m_Date2 = f.Date2
-            LoadMatchList()
-        End If
+        Using f As New fGetDate
+            f.Date1 = m_Date1
+            f.Date2 = m_Date2
+            If f.ShowDialog = Windows.Forms.DialogResult.OK Then
+                m_Date1 = f.Date1
+                m_Date2 = f.Date2
+                LoadMatchList()
+            End If
+        End Using
         lblFromDt.Text = m_Date1
         lblToDate.Text = m_Date2
     End Sub
@@ -157,6 +160,8 @@ Public Class fSelectMatchMulti
         e.DrawBackground()
         e.Graphics.FillRectangle(b, e.Bounds)
         e.Graphics.DrawString(e.Header.Text, StdColors.FontGridHeader, Brushes.Black, e.Bounds, sf)
+        b.Dispose()
+        sf.Dispose()
     End Sub
     Private Sub lv1_DrawItem(sender As Object, e As DrawListViewItemEventArgs) Handles lv1.DrawItem
         ' OwnerDraw is on so the column headers can be painted. DrawDefault lets the system draw
