@@ -73,6 +73,7 @@ Public Class fTeam
         FillTable(Conn, "Select PlayerName,PlayerID from PlayerMaster where TeamID=" & mCM.ID, tbl, Nothing)
         ' One extra blank row is added for new entries, with at least 20 rows shown. For example,
         ' 25 players give 26 rows and 3 players give 20 rows.
+        PGrid.Rows.Clear()
         PGrid.RowCount = tbl.Rows.Count + 1
         If PGrid.RowCount < 20 Then PGrid.RowCount = 20
         For I As Integer = 0 To tbl.Rows.Count - 1
