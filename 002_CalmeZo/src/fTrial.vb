@@ -292,15 +292,17 @@ Public Class fTrial
     End Sub
 
     Private Sub Period()
-        With New fGetDate
-            .Date1 = Me.m_Date1
-            .Date2 = Me.m_Date2
-            If (.ShowDialog() = Windows.Forms.DialogResult.OK) Then
-                Me.m_Date1 = .Date1
-                Me.m_Date2 = .Date2
-                Me.RefreshGrids()
-            End If
-        End With
+        Using dlg As New fGetDate
+            With dlg
+                .Date1 = Me.m_Date1
+                .Date2 = Me.m_Date2
+                If (.ShowDialog() = Windows.Forms.DialogResult.OK) Then
+                    Me.m_Date1 = .Date1
+                    Me.m_Date2 = .Date2
+                    Me.RefreshGrids()
+                End If
+            End With
+        End Using
         ' The labels are reset even when the dialog is cancelled.
         Me.lblFromDt.Text = CStr(Me.m_Date1)
         Me.lblToDt.Text = CStr(Me.m_Date2)
