@@ -158,6 +158,7 @@ Public Class fVoucher
         If mZ.ShowDialog <> Windows.Forms.DialogResult.OK Then
             e.Cancel = True
         End If
+        mZ.Dispose()
     End Sub
 
     Private Sub mCM_BeforeModify(ByVal e As CalmeZo.ValidationEventArgs) Handles mCM.BeforeModify
@@ -222,13 +223,13 @@ Public Class fVoucher
         ' New vouchers must be dated between 100 days ago and today. For example, on the 110th day
         ' of the year, day 10 is the earliest allowed.
         If mCM.NewMode() Then
-            If CDate(txtDate.Text) > Today.Date Then
+            If mDate > Today.Date Then
                 MsgBox("Date cannot be more than system date " & Today.ToString("dd-MMM-yyyy"), MsgBoxStyle.Exclamation)
                 txtDate.Focus()
                 e.Cancel = True
                 Exit Sub
             End If
-            If CDate(txtDate.Text) < Today.AddDays(-100).Date Then
+            If mDate < Today.AddDays(-100).Date Then
                 MsgBox("Date cannot be less than date " & Today.AddDays(-100).ToString("dd-MMM-yyyy"), MsgBoxStyle.Exclamation)
                 txtDate.Focus()
                 e.Cancel = True
