@@ -38,7 +38,7 @@ Public Class ffindValue
         ' FindAmt holds the absolute value as text, and cells are reduced the same way, so matches
         ' compare text: "-12.50" and "12.5" both become "12.5". A zero amount means no amount
         ' search.
-        FindAmt = Math.Abs(Val(uiFindAmt.Text))
+        FindAmt = Math.Abs(Val(Replace(uiFindAmt.Text, ",", "")))
 
         uiFindAmt.Focus()
 
@@ -51,7 +51,7 @@ Public Class ffindValue
         If Not String.IsNullOrEmpty(Find) Then Debit = True
         If CDbl(FindAmt) <> 0 Then Credit = True
 
-        iRow = Grid.CurrentCell.RowIndex
+        If Grid.CurrentCell Is Nothing Then iRow = Grid.RowCount - 1 Else iRow = Grid.CurrentCell.RowIndex
 
         ' Starts at the row after the current one and wraps to row 0, visiting RowCount - 1 rows:
         ' with 5 rows and row 3 current, rows 4, 0, 1, 2. The current row is never tested, so a
@@ -62,10 +62,10 @@ Public Class ffindValue
             If iRow > Grid.RowCount - 1 Then iRow = 0
 
             With Grid.Rows(iRow)
-                CrNar = .Cells(NarCol).Value
+                CrNar = mProc2.eNull(.Cells(NarCol).Value)
                 DbAmt = Math.Abs(Val(mProc2.eNull(.Cells(DebitCol).Value)))
                 CrAmt = Math.Abs(Val(mProc2.eNull(.Cells(CreditCol).Value)))
-                BalAmt = Math.Abs(Val(mProc2.eNull(.Cells(BalanceCol).Value)))
+                BalAmt = Math.Abs(Val(Replace(mProc2.eNull(.Cells(BalanceCol).Value), ",", "")))
 
                 'If Debit And Credit Is True Then Look By Narration and Amount
                 If Debit And Credit Then
