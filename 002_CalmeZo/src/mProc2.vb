@@ -253,6 +253,7 @@ Module mProc2
 
       g.ScaleTransform(1 / iHorizRatio, 1 / iVertRatio)
       g.DrawImage(bitmapToResize, 0, 0, bitmapToResize.Width, bitmapToResize.Height)
+      g.Dispose()
 
       Return result
    End Function
