@@ -226,6 +226,7 @@ Public Class fCommitedBalances
             m_Date2 = fGD.Date2
             RefreshGrids()
         End If
+        fGD.Dispose()
     End Sub
 
     Private Sub FullPeriod()

@@ -200,6 +200,7 @@ Public Class fDayBook
         f.Date1 = m_Date1 : f.Date2 = m_Date2
         ' Dates change and the grid reloads only on OK.
         If f.ShowDialog = Windows.Forms.DialogResult.OK Then m_Date1 = f.Date1 : m_Date2 = f.Date2 : RefreshGrid()
+        f.Dispose()
 
         lblFromDt.Text = m_Date1
         lblToDt.Text = m_Date2

@@ -166,6 +166,7 @@ Public Class fMatchLedger
       m_Date2 = fg.Date2
       Call RefreshGrid()
     End If
+    fg.Dispose()
     ' The labels are rewritten even on Cancel; they then show the unchanged dates.
     lblFromDt.Text = m_Date1
     lblToDate.Text = m_Date2

@@ -138,6 +138,7 @@ Public Class fMatchResults
             m_Date2 = frm.Date2
             RefreshGrid()
         End If
+        frm.Dispose()
         ' The labels are set even when the dialog is cancelled, so they show the unchanged range.
         lblFromDt.Text = m_Date1
         lblToDt.Text = m_Date2

@@ -161,6 +161,7 @@ Public Class fPMSummary
             m_Date2 = frm.Date2
             RefreshGrid()
         End If
+        frm.Dispose()
     End Sub
 
     Private Sub uba1_Click(ByVal sender As Object, ByVal e As UBAClickEventArgs) Handles uba1.Click

@@ -547,6 +547,7 @@ Public Class fPartyBalances
             m_Date2 = FGD.Date2
             RefreshGrids()
         End If
+        FGD.Dispose()
     End Sub
 
     Private Sub cmbPartner_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbPartner.SelectedIndexChanged

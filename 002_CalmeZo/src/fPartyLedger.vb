@@ -176,6 +176,7 @@ Public Class fPartyLedger
             m_Date2 = fp.Date2
             RefreshGrid()
         End If
+        fp.Dispose()
     End Sub
 
     Private Sub FullPeriod()

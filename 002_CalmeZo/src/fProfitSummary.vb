@@ -344,6 +344,7 @@ Public Class fProfitSummary
             ' A cancelled dialog keeps the old period and does not reload the grid.
             RefreshGrid()
         End If
+        fr.Dispose()
 
         ' The labels are rewritten even on cancel. They show the same dates then.
         lblFromDt.Text = m_Date1
