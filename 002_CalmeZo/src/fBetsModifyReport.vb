@@ -175,7 +175,9 @@ Public Class fBetsModifyReport
         If dr = Windows.Forms.DialogResult.OK Then
             MatchID = f.MatchID
             f.Close()
+            f.Dispose()
         Else
+            f.Dispose()
             ' Any error raised while closing is ignored.
             Try : Me.Close() : Catch ex As Exception : End Try
             Exit Sub

@@ -38,11 +38,13 @@ Public Class fCupBets
             Dim xFrm As New fSelectMatch
             xFrm.CupMode = True
             If xFrm.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then
+                xFrm.Dispose()
                 Me.Close()
                 Exit Sub
             End If
             CupID = xFrm.CupID
             xFrm.Close()
+            xFrm.Dispose()
         End If
         LoadCup()
     End Sub

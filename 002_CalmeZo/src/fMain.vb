@@ -124,10 +124,11 @@ Public Class fMain
     ''' </summary>
     Private Sub AddMatchItem(ByVal Menu As ToolStripMenuItem, ByVal Text As String, ByVal MakeForm As Func(Of Integer, Form), Optional ByVal CupMode As Boolean = False, Optional ByVal DeclaredOnly As Boolean = False)
         AddItem(Menu, Text, Function()
-                                Dim S As New fSelectMatch With {.CupMode = CupMode, .DeclaredOnly = DeclaredOnly}
-                                If S.ShowDialog(Me) <> DialogResult.OK Then Return Nothing
-                                S.Close()
-                                Return MakeForm(If(CupMode, S.CupID, S.MatchID))
+                                Using S As New fSelectMatch With {.CupMode = CupMode, .DeclaredOnly = DeclaredOnly}
+                                    If S.ShowDialog(Me) <> DialogResult.OK Then Return Nothing
+                                    S.Close()
+                                    Return MakeForm(If(CupMode, S.CupID, S.MatchID))
+                                End Using
                             End Function)
     End Sub
 
@@ -139,10 +140,11 @@ Public Class fMain
     ''' </summary>
     Private Sub AddMatchesItem(ByVal Menu As ToolStripMenuItem, ByVal Text As String, ByVal MakeForm As Func(Of List(Of String), Form))
         AddItem(Menu, Text, Function()
-                                Dim S As New fSelectMatchMulti With {.MatchIDs = m_MatchIDs}
-                                If S.ShowDialog(Me) <> DialogResult.OK Then Return Nothing
-                                S.Close()
-                                Return MakeForm(m_MatchIDs)
+                                Using S As New fSelectMatchMulti With {.MatchIDs = m_MatchIDs}
+                                    If S.ShowDialog(Me) <> DialogResult.OK Then Return Nothing
+                                    S.Close()
+                                    Return MakeForm(m_MatchIDs)
+                                End Using
                             End Function)
     End Sub
 

@@ -34,10 +34,12 @@ Public Class fPattiDetail
             If F.ShowDialog(Me) = DialogResult.OK Then
                 Me.MatchID = F.MatchID
                 F.Close()
+                F.Dispose()
                 MakeGrids()
                 RefreshGrid()
                 Grid.Visible = True
             Else
+                F.Dispose()
                 ' Closing from the Shown handler is wrapped so that a failed close leaves the form
                 ' open and Shown still returns.
                 Try

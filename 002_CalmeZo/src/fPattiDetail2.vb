@@ -22,7 +22,9 @@ Public Class fPattiDetail2
             If f.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
                 MatchID = f.MatchID
                 f.Close()
+                f.Dispose()
             Else
+                f.Dispose()
                 Try
                     Me.Close()
                 Catch ex As Exception
