@@ -67,7 +67,7 @@ Public Class fSelectTeam
         ' A double-click acts as a press of the Select button.
         uba1.Item("Select").PerformClick()
     End Sub
-    Private Sub Grid_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
+    Private Sub Grid_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles Grid.KeyDown
         If e.KeyCode = Keys.Enter Then
             uba1.Item("Select").PerformClick()
         End If
