@@ -61,7 +61,7 @@ Public Class fCup
             MsgBox("Please enter cup date", MsgBoxStyle.Exclamation)
             txtDate.Focus() : e.Cancel = True : Exit Sub
         End If
-        If Not IsDate(txtDate.Text) Then
+        If Not mDI1.IsValid() Then
             MsgBox("Cup date is not valid.", MsgBoxStyle.Exclamation)
             txtDate.Focus() : e.Cancel = True : Exit Sub
         End If
