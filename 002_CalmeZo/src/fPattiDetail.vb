@@ -207,7 +207,7 @@ Public Class fPattiDetail
                         Row = .Rows.Add()
                         With .Rows(Row)
                             ' The Tag holds the PartyID read on double-click. Match header and
-                            ' total rows get no Tag in this cell, and CInt of Nothing gives 0.
+                            ' total rows get no Tag in this cell, and open nothing.
                             .Cells(1).Tag = dr("PartyID")
                             .Cells(0).Value = Sno
                             .Cells(1).Value = dr("Party")
@@ -379,7 +379,7 @@ Public Class fPattiDetail
     End Sub
 
     Private Sub Grid_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles Grid.CellDoubleClick
-        If e.RowIndex <> -1 Then
+        If e.RowIndex <> -1 AndAlso Me.Grid.Rows(e.RowIndex).Cells(1).Tag IsNot Nothing Then
             ' Opens session bet details for the clicked row's party under the match of the block
             ' it belongs to, passing Runs through.
             Dim r As Integer = e.RowIndex

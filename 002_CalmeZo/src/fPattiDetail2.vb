@@ -174,7 +174,7 @@ Public Class fPattiDetail2
     End Sub
 
     Private Sub Grid_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles Grid.CellDoubleClick
-        If e.RowIndex <> -1 Then
+        If e.RowIndex <> -1 AndAlso Grid.Rows(e.RowIndex).Cells(1).Tag IsNot Nothing Then
             With New fBetDetails
                 .MatchID = MatchID
                 ' Opens session bets for the row's "Patti of" party.
