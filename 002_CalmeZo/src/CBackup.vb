@@ -41,7 +41,7 @@ Public Class CBackup
 
         sWinPath = My.Application.Info.DirectoryPath
 
-        sBackupFilePath = My.Computer.FileSystem.CombinePath(sWinPath, CType("Backup", String))
+        sBackupFilePath = My.Computer.FileSystem.CombinePath(sWinPath, "Backup")
         If Not My.Computer.FileSystem.DirectoryExists(sBackupFilePath) Then MkDir(sWinPath & "\Backup")
         If My.Computer.FileSystem.DirectoryExists(sBackupFilePath) = False Then MkDir(sWinPath & "\Backup")
 

@@ -485,7 +485,7 @@ Public Class cUpdateDB
     Private Sub UpdateOBal()
         Using DT As New DataTable
             ' TRANSSRC 9 is the value assigned to BOOK='O' rows in the V < 113 step.
-            FillTable(Conn, "SELECT A.PARTYID,A.AMT FROM ACTRANSDETAIL A INNER JOIN ACTRANSMASTER B ON A.TRANSID=B.TRANSID WHERE B.TRANSSRC=" & 9, DT, Nothing)
+            FillTable(Conn, "SELECT A.PARTYID,A.AMT FROM ACTRANSDETAIL A INNER JOIN ACTRANSMASTER B ON A.TRANSID=B.TRANSID WHERE B.TRANSSRC=" & eTransSrc.OpeningBalance, DT, Nothing)
             For Each R As DataRow In DT.Rows
                 ' Only parties whose OBALANCE is still 0 are set, so existing balances are kept.
                 ' If a party has several TRANSSRC 9 detail rows, the first one with a nonzero AMT
@@ -594,7 +594,7 @@ Public Class cUpdateDB
     Private Sub ConvertPartnerGroups()
         Dim DR As DataRow, sql As String, sql2 As String, sql3 As String, groupID As Integer
         Using DT As New DataTable
-            sql = "SELECT DISTINCT PARTYID,PARTY FROM PARTYMASTER WHERE TYPEID=" & 2 & " AND PROFIT_RATE=0"
+            sql = "SELECT DISTINCT PARTYID,PARTY FROM PARTYMASTER WHERE TYPEID=" & eTypes.Partner & " AND PROFIT_RATE=0"
             FillTable(Conn, sql, DT, Nothing)
             For Each DR In DT.Rows
                 ' Single quotes are doubled so a party name containing an apostrophe still forms a

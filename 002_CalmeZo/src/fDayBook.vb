@@ -110,7 +110,7 @@ Public Class fDayBook
                                         "PartyMaster p on a.PartyID=p.PartyID where a.PartyID<>" & _
                                         "701 and b.TransDate between " & _
                                         mMain.FmtFbDate(m_Date1) & " and " & mMain.FmtFbDate(m_Date2) & _
-                                        " AND (b.TransSrc=" & 2 & " OR b.TransSrc=" & 3 & _
+                                        " AND (b.TransSrc=" & eTransSrc.Cash & " OR b.TransSrc=" & eTransSrc.Transfer & _
                                         ") order by b.TransDate,a.TransID", dt, Nothing)
 
             Grid.Rows.Clear()

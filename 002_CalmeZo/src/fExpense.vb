@@ -25,7 +25,7 @@ Public Class fExpense
             .Conn = mMain.Conn
             .FocusCtrl = txtParty
             .HasRGrid = True
-            .QryFilter = "TypeID=" & 3
+            .QryFilter = "TypeID=" & eTypes.Expense
             .PermType = "MOTH"
             .Init(Me, "PartyMaster", "PartyID", "Party", 1)
         End With

@@ -19,7 +19,7 @@ Partial Public Class fMatchBets
         ' Rows with a null Status are kept by the explicit IS NULL test, because NOT IN alone
         ' treats a null Status as unknown and drops the row. Parties with status S or H are left
         ' out of the search list.
-        m_SGrid.FillFromQry("Select Party,PartyID from Partymaster Where TypeID=" & 1 & " and (Status not in ('S','H') or Status is null) Order by Party")
+        m_SGrid.FillFromQry("Select Party,PartyID from Partymaster Where TypeID=" & eTypes.Party & " and (Status not in ('S','H') or Status is null) Order by Party")
         ' Both combos stay hidden until LoadMatch returns, so if LoadMatch throws they remain
         ' hidden.
         cmbBookNo.Visible = False

@@ -48,7 +48,7 @@ Public Class fMatchSummary2
 
     Private Sub MakeGrids()
         MakeGrid(Grid)
-        mProc2.FillListControl(mMain.Conn, "Select GroupName,GroupID from GroupMaster where GroupType=" & 1 & " order by GroupName", cmbGroups)
+        mProc2.FillListControl(mMain.Conn, "Select GroupName,GroupID from GroupMaster where GroupType=" & eGroupType.Party & " order by GroupName", cmbGroups)
         cmbGroups.Items.Add(New ComboItem("---All---", -999))
         cmbGroups.SelectedIndex = cmbGroups.Items.Count - 1
     End Sub

@@ -46,7 +46,7 @@ Public Class fPartyBalances
         End With
 
         ' A TypeID left at 0 by the caller is treated as 1.
-        If TypeID = 0 Then TypeID = 1
+        If TypeID = 0 Then TypeID = eTypes.Party
 
         With Me.cmbStatus
             .Items.Add("Running Only")
@@ -56,19 +56,19 @@ Public Class fPartyBalances
             .SelectedIndex = 0
         End With
 
-        If TypeID = 1 Then
-            FillListControl(mMain.Conn, "Select GroupName,GroupID from GroupMaster where GroupType=" & CInt(1) & " order by GroupName", cmbGroups)
+        If TypeID = eTypes.Party Then
+            FillListControl(mMain.Conn, "Select GroupName,GroupID from GroupMaster where GroupType=" & eGroupType.Party & " order by GroupName", cmbGroups)
             ' "---All---" must stay the last item, because the filter code treats the last index
             ' as "no filter".
             cmbGroups.Items.Add(New ComboItem("---All---", -999))
             cmbGroups.SelectedIndex = cmbGroups.Items.Count - 1
 
-            FillListControl(mMain.Conn, "Select Party,PartyID from PartyMaster where TypeID=" & 2 & " and (Status is Null or Status<>'S') order by Party", cmbPartner)
+            FillListControl(mMain.Conn, "Select Party,PartyID from PartyMaster where TypeID=" & eTypes.Partner & " and (Status is Null or Status<>'S') order by Party", cmbPartner)
             cmbPartner.Items.Add(New ComboItem("---All---", -999))
             cmbPartner.SelectedIndex = cmbPartner.Items.Count - 1
             Me.Text = "Partywise Balances"
 
-        ElseIf TypeID = 2 Then
+        ElseIf TypeID = eTypes.Partner Then
             Me.Text = "Partnerwise Balances"
 
         End If
@@ -176,7 +176,7 @@ Public Class fPartyBalances
             End With
         End If
 
-        If TypeID = 2 Then
+        If TypeID = eTypes.Partner Then
             ' For partners the net total is negated before it is labelled. A net of 500 becomes
             ' -500 and is shown as "Total Loss".
             m_TotBal = -m_TotBal
@@ -226,13 +226,13 @@ Public Class fPartyBalances
 
         Dim where As String = "p.TypeID=" & Me.TypeID
 
-        If TypeID = 1 Then
+        If TypeID = eTypes.Party Then
 
-            If mMain.Cfg("ShowPatnres") = "" Then mMain.Cfg("ShowPatnres") = CStr(0)
+            If mMain.Cfg("ShowPatnres") = "" Then mMain.Cfg("ShowPatnres") = "0"
 
             ' When ShowPatnres is 1, partners (TypeID 2) are listed along with parties.
-            If mMain.Cfg("ShowPatnres") = CInt(1) Then
-                where = "p.TypeID in (" & CInt(1) & "," & CInt(2) & ")"
+            If mMain.Cfg("ShowPatnres") = 1 Then
+                where = "p.TypeID in (" & eTypes.Party & "," & eTypes.Partner & ")"
             End If
 
 
@@ -345,11 +345,11 @@ Public Class fPartyBalances
     Private Sub RefreshGrid4Col(ByVal iPart As Integer)
         Dim where As String = "p.TypeID=" & Me.TypeID
 
-        If TypeID = 1 Then
-            If mMain.Cfg("ShowPatnres") = "" Then mMain.Cfg("ShowPatnres") = CStr(0)
+        If TypeID = eTypes.Party Then
+            If mMain.Cfg("ShowPatnres") = "" Then mMain.Cfg("ShowPatnres") = "0"
 
-            If mMain.Cfg("ShowPatnres") = CInt(1) Then
-                where = "p.TypeID in (" & CInt(1) & "," & CInt(2) & ")"
+            If mMain.Cfg("ShowPatnres") = 1 Then
+                where = "p.TypeID in (" & eTypes.Party & "," & eTypes.Partner & ")"
             End If
 
             If Me.cmbPartner.SelectedIndex < cmbPartner.Items.Count - 1 Then
@@ -357,7 +357,7 @@ Public Class fPartyBalances
             End If
         End If
 
-        If TypeID = 1 AndAlso Me.cmbGroups.SelectedIndex < cmbGroups.Items.Count - 1 Then
+        If TypeID = eTypes.Party AndAlso Me.cmbGroups.SelectedIndex < cmbGroups.Items.Count - 1 Then
             where = where & " and p.GroupID=" & cmbGroups.SelectedItem.itemdata
         End If
 
@@ -520,7 +520,7 @@ Public Class fPartyBalances
         Using prn As New CPrintGrid
             prn.Vars.Add("Title", Me.Text)
 
-            If TypeID = 1 Then
+            If TypeID = eTypes.Party Then
                 prn.Vars.Add("LTitle1", "Group: " & cmbGroups.Text)
             End If
 
@@ -557,7 +557,7 @@ Public Class fPartyBalances
             Me.cmbGroups.Visible = False
 
             If Me.cmbPartner.SelectedItem.ItemData = -999 Then
-                FillListControl(mMain.Conn, "Select GroupName,GroupID from GroupMaster where GroupType=" & CInt(1) & " order by GroupName", cmbGroups)
+                FillListControl(mMain.Conn, "Select GroupName,GroupID from GroupMaster where GroupType=" & eGroupType.Party & " order by GroupName", cmbGroups)
             Else
                 FillListControl(mMain.Conn, "Select g.GroupName,g.GroupID from PartyMaster p Inner Join GroupMaster g on p.GroupID=g.GroupID where p.PartnerID=" & cmbPartner.SelectedItem.ItemData & " order by g.GroupName", cmbGroups)
             End If

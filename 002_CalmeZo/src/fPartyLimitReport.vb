@@ -39,7 +39,7 @@ Public Class fPartyLimitReport
     Private Sub MakeGrids()
         MakeGrid(Grid)
 
-        FillListControl(Conn, "Select GroupName,GroupID from GroupMaster where GroupType=" & 1 & " order by GroupName", Me.cmbGroups)
+        FillListControl(Conn, "Select GroupName,GroupID from GroupMaster where GroupType=" & eGroupType.Party & " order by GroupName", Me.cmbGroups)
         Me.cmbGroups.Items.Add(New ComboItem("---All---", -999))
         ' The "All" item must stay last. RefreshGrid treats the last index as "no group filter",
         ' so any item added after it would break that rule.

@@ -30,7 +30,7 @@ Public Class fPartyMatchBets
 
         m_SGrid = New CSearchGrid(Me.txtParty, Me.SGrid1)
         ' Only parties with TypeID 1 are offered in the search list.
-        m_SGrid.FillFromQry("Select Party,PartyID from Partymaster where TypeID=" & 1 & " Order by Party")
+        m_SGrid.FillFromQry("Select Party,PartyID from Partymaster where TypeID=" & eTypes.Party & " Order by Party")
 
         ' The columns must exist before LoadMatchBets, which writes cells 0-8 and renames headers
         ' 6 and 7.

@@ -37,7 +37,7 @@ Public Class fPartyProfitLoss
     Private Sub MakeGrids()
         Call MakeGrid(Grid1)
         Call MakeGrid(Grid2)
-        mProc2.FillListControl(mMain.Conn, "Select GroupName,GroupID from GroupMaster where GroupType=" & 1 & " order by GroupName", Me.cmbGroups)
+        mProc2.FillListControl(mMain.Conn, "Select GroupName,GroupID from GroupMaster where GroupType=" & eGroupType.Party & " order by GroupName", Me.cmbGroups)
         Me.cmbGroups.Items.Add(New ComboItem("---All---", -999))
         Me.cmbGroups.SelectedIndex = Me.cmbGroups.Items.Count - 1
     End Sub

@@ -24,7 +24,7 @@ Public Class fPartyReport
             .Items.Add("All")
             .SelectedIndex = 0
         End With
-        mProc2.FillListControl(mMain.Conn, "Select GroupName,GroupID from GroupMaster where GroupType=" & CStr(1) & " order by GroupName", Me.cmbGroups)
+        mProc2.FillListControl(mMain.Conn, "Select GroupName,GroupID from GroupMaster where GroupType=" & eGroupType.Party & " order by GroupName", Me.cmbGroups)
         Me.cmbGroups.Items.Add(New ComboItem("---All---", -999))
         ' The "---All---" entry must stay last, because RefreshGrid treats the last index as "no
         ' group filter".

@@ -15,7 +15,7 @@ Public Class fTeam
     Private Sub fParty_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         If Not mMain.mUser.HasPerm("MOTH.V", True) Then Me.Close() : Exit Sub
         FI = New CFormInfo(Me.Text, Me)
-        FillListControl(Conn, "Select GroupName,GroupID from GroupMaster where GroupType=" & 2 & " order by GroupName", cmbGroup)
+        FillListControl(Conn, "Select GroupName,GroupID from GroupMaster where GroupType=" & eGroupType.Team & " order by GroupName", cmbGroup)
         If cmbGroup.Text = "" Then cmbGroup.SelectedIndex = 0
         PGrid.Columns.Add("PlayerName", "Player Name")
         PGrid.Columns(0).Width = PGrid.Width - 25

@@ -222,7 +222,7 @@ Public Class fTrial
             "Select a1.PartyID, Sum(a1.Amt) as CBal from AcTransDetail a1 " & _
                 "Inner Join AcTransMaster a2 on a1.TransID=a2.TransID where a2.TransDate<=" & mMain.FmtFbDate(Me.m_Date2) & _
                 " Group By a1.PartyID ) a " & _
-                "Inner Join PartyMaster p on a.PartyID=p.PartyID where p.TypeID=" & 1 & " and " & sCond
+                "Inner Join PartyMaster p on a.PartyID=p.PartyID where p.TypeID=" & eTypes.Party & " and " & sCond
             mProc2.FillTable(mMain.Conn, q, dt, Nothing)
             ' After the loop, i equals the number of listed parties, so this line sits right below
             ' the last party.

@@ -39,7 +39,7 @@ Public Class fVoucher
             .HasRGrid = False
             ' SaveValues always writes TransSrc 1, so this filter limits browsing to vouchers
             ' entered through this form. Keep the two in step.
-            .QryFilter = "TransSrc=" & 1
+            .QryFilter = "TransSrc=" & eTransSrc.Journal
             .PermType = "TLGR"
             .Init(Me, "AcTransMaster", "TransID", "Series", 5)
         End With
@@ -89,7 +89,7 @@ Public Class fVoucher
                     Dim v As Int32 = 1
                     ' Only partners of type 2 with status 'R' whose start date is on or before the
                     ' voucher date get a share.
-                    mProc2.FillTable(mMain.Conn, "Select Profit_Rate,PartyID from PartyMaster where TypeID=" & 2 & " and Start_Date <= " & mMain.FmtFbDate(txtDate.Text) & " and Status='R'", dt, mCM.Trn)
+                    mProc2.FillTable(mMain.Conn, "Select Profit_Rate,PartyID from PartyMaster where TypeID=" & eTypes.Partner & " and Start_Date <= " & mMain.FmtFbDate(txtDate.Text) & " and Status='R'", dt, mCM.Trn)
                     For Each r As DataRow In dt.Rows
                         ' Example: an amount of 1000 with rates 60 and 40 gives rows of 600 and
                         ' 400, and PTot is 1000.

@@ -48,7 +48,7 @@ Module mSideBets
     Public Function NewPartySearch(ByVal TxtBox As TextBox, ByVal Grid As DataGridView) As CSearchGrid
         Dim S As New CSearchGrid(TxtBox, Grid)
         S.GMode = CSearchGrid.enGMode.PartyMaster
-        S.FillFromQry("Select Party,PartyID from Partymaster Where TypeID=" & 1 & " and (Status not in ('S','H') or Status is null) Order by Party")
+        S.FillFromQry("Select Party,PartyID from Partymaster Where TypeID=" & eTypes.Party & " and (Status not in ('S','H') or Status is null) Order by Party")
         Return S
     End Function
 
