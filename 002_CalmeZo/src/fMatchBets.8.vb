@@ -113,7 +113,6 @@ Partial Public Class fMatchBets
                 Dim P_, TID, p_rTrf As Integer
                 Dim p_rAmt, p_rTrfAmt As Decimal
 
-                '9-Issue------------------------------------------------------------------------------------------------------
                 '********Handle self patti through match account
                 Using dt As New DataTable
                     ' This moves a party's own patti into SELF_PATTI_PER and shifts its patti chain up
@@ -144,7 +143,6 @@ Partial Public Class fMatchBets
                         p_rTComm = 0
                         p_rTComm_2 = 0
 
-                        '9-Issue
                         If bTied Then
                             ' In an abandoned match every row settles at 0.
                             ResultAmt = 0
@@ -167,7 +165,6 @@ Partial Public Class fMatchBets
                         If NoTF Then
                             Dim p_SelfComm As Decimal = eNullN(ds.Rows(i)("Self_Patti_Per"))
                             If p_SelfComm <> 0 Then
-                                '9-Issue
                                 newResultAmt = ResultAmt - Decimal.Round(ResultAmt * p_SelfComm / 100, 2)
                             End If
                         End If
@@ -195,17 +192,14 @@ Partial Public Class fMatchBets
                         If p_rSelfTComm_2 <> 0 Then
                             If p_rSelfTComm_2 < 0 Then
                                 If ResultAmt > 0 Then
-                                    '9-Issue
                                     p_rTComm = Decimal.Round((newResultAmt * p_rSelfTComm_2 / 100), 2)
                                 End If
                             ElseIf p_ComRate < 0 Then
                                 If ResultAmt > 0 Then
-                                    '9-Issue
                                     p_rTComm = Decimal.Round((newResultAmt * p_rSelfTComm_2 / 100), 2)
                                 End If
                             Else
                                 If ResultAmt < 0 Then
-                                    '9-Issue
                                     p_rTComm = Decimal.Round(-(newResultAmt * p_rSelfTComm_2 / 100), 2)
                                 End If
                             End If
@@ -217,17 +211,14 @@ Partial Public Class fMatchBets
                         If p_rTpComm_2 <> 0 Then
                             If p_rTpComm_2 < 0 Then
                                 If ResultAmt > 0 Then
-                                    '9-Issue
                                     p_rTComm_2 = Decimal.Round((newResultAmt * p_rTpComm_2 / 100), 2)
                                 End If
                             ElseIf p_ComRate < 0 Then
                                 If ResultAmt > 0 Then
-                                    '9-Issue
                                     p_rTComm_2 = Decimal.Round((newResultAmt * p_rTpComm_2 / 100), 2)
                                 End If
                             Else
                                 If ResultAmt < 0 Then
-                                    '9-Issue
                                     p_rTComm_2 = Decimal.Round(-(newResultAmt * p_rTpComm_2 / 100), 2)
                                 End If
                             End If
@@ -237,8 +228,6 @@ Partial Public Class fMatchBets
                     Next
                 End Using
 
-                '11-Issue
-                '8-Issue
                 Using dt As New DataTable
                     ' This is a second commission pass on each party's net result for the match, not
                     ' on single rows. It uses the Comm rate rather than Comm2. The amounts are added
@@ -430,7 +419,6 @@ Partial Public Class fMatchBets
 
                                 V.Save()
                                 '-------------------------------------------------------------------------
-                                '9-Future issue
                                 p_rTrfAmt += p_rAmt
                                 '-------------------------------------------------------------------------
                             End With
@@ -496,7 +484,6 @@ Partial Public Class fMatchBets
                                             ' UnderPartyID1/Patti_Per1.
                                             Try
                                                 'Find Patti_Per----------------------------
-                                                '9-Issue------------------------------------------------------------------------------------------------------
                                                 FillTable(Conn, "Select First 1 a." & p_TrfFldName & " as UPartyID,a." & p_TrfFldPCName & " as PattiPer,a.Patti_Per as PP1,a.UnderPartyID as UPID1 " _
                                                           & "from MATCHTRANS a where a.PartyID=" & .Item("PartyID") _
                                                           & " and a.MatchID=" & m_MatchID _
@@ -514,7 +501,6 @@ Partial Public Class fMatchBets
                                                         P_PartyID = p_TrfFldName
                                                         P_PattiPer = p_TrfFldPCName
                                                     End If
-                                                    '9-Future issue------------------------------------------------------------------------------------------------------
                                                     FillTable(Conn, "Select First 1 a." & P_PartyID & " as UPartyID,a." & P_PattiPer & " as PattiPer,a.Patti_Per1 as PP1,a.UnderPartyID1 as UPID1 " _
                                                           & "from SESSIONTRANS a where a.PartyID=" & .Item("PartyID") _
                                                           & " and a.MatchID=" & m_MatchID _
@@ -532,7 +518,6 @@ Partial Public Class fMatchBets
                                             Finally
                                                 p_SelfPer_Tbl.Dispose()
                                             End Try
-                                            '9-Issue------------------------------------------------------------------------------------------------------
                                             If Per <> 0 Then
                                                 ' A percent with no party only shows a message. That
                                                 ' level is skipped for this party, and declaration
@@ -662,7 +647,6 @@ Partial Public Class fMatchBets
 
                 MatchTrans.RefreshLimitChart()
 
-                '9-Issue
                 m_WTeam = WTeam
                 WT = MC.WonBy
 

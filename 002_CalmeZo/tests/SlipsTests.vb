@@ -1,6 +1,6 @@
 ''' <summary>
-''' Issue 11, items 4 and 5: equal per-table results both count against the party limit
-''' (CCheckLimit), and a team declared in two cups is summed once in fCupPSummary's team view.
+''' Report totals: equal per-table results both count against the party limit (CCheckLimit), and
+''' a team declared in two cups is summed once in fCupPSummary's team view.
 ''' </summary>
 <Collection("db")>
 Public Class SlipsTests
