@@ -106,13 +106,13 @@ Public Class CBackup
 
             ' Delete the other backup files
             On Error Resume Next
-            Dim fila As FileInfo
-            Dim diractual As DirectoryInfo
-            Dim strFecha As String = sWinPath & "\Backup"
-            diractual = My.Computer.FileSystem.GetDirectoryInfo(strFecha)
+            Dim oFile As FileInfo
+            Dim oBackupDir As DirectoryInfo
+            Dim sBackupDir As String = sWinPath & "\Backup"
+            oBackupDir = My.Computer.FileSystem.GetDirectoryInfo(sBackupDir)
 
-            For Each fila In diractual.GetFiles
-                fila.Delete()
+            For Each oFile In oBackupDir.GetFiles
+                oFile.Delete()
             Next
         End If
 

@@ -69,20 +69,20 @@ Public Class CExport
         ' Excel column letters are built from a column code starting at 65 ("A"), one column per
         ' visible grid column, so hidden columns leave no gaps in the sheet.
         Dim cn As Integer = 65
-        Dim ace As String = ChrW(cn)
+        Dim colLetters As String = ChrW(cn)
 
         For Each c As DataGridViewColumn In Grid.Columns
             If c.Visible Then
-                ace = ColName(cn)
-                xlWorkSheet.Columns(ace + ":" + ace).ColumnWidth = c.Width \ 10
-                xlWorkSheet.Columns(ace + ":" + ace).Font.Name = Grid.DefaultCellStyle.Font.Name
-                xlWorkSheet.Columns(ace + ":" + ace).Font.Size = Grid.DefaultCellStyle.Font.Size
+                colLetters = ColName(cn)
+                xlWorkSheet.Columns(colLetters + ":" + colLetters).ColumnWidth = c.Width \ 10
+                xlWorkSheet.Columns(colLetters + ":" + colLetters).Font.Name = Grid.DefaultCellStyle.Font.Name
+                xlWorkSheet.Columns(colLetters + ":" + colLetters).Font.Size = Grid.DefaultCellStyle.Font.Size
                 cn += 1
             End If
         Next
         ' The titles are merged from column A to this last visible column; with no visible columns
         ' this stays "A".
-        Dim lastace As String = ace
+        Dim lastCol As String = colLetters
 
         r += 1
         With xlWorkSheet.Range("A" & r)
@@ -91,7 +91,7 @@ Public Class CExport
             .HorizontalAlignment = -4108   'horizontal
             .FormulaR1C1 = Title
         End With
-        xlWorkSheet.range("A" & r & ":" & lastace & r).merge()
+        xlWorkSheet.range("A" & r & ":" & lastCol & r).merge()
 
         If Not String.IsNullOrEmpty(Title1) Then
             r += 2
@@ -103,7 +103,7 @@ Public Class CExport
                 .HorizontalAlignment = -4108   'horizontal
                 .FormulaR1C1 = Title1
             End With
-            xlWorkSheet.range("A" & r & ":" & lastace & r).merge()
+            xlWorkSheet.range("A" & r & ":" & lastCol & r).merge()
         End If
 
         If Not String.IsNullOrEmpty(Title2) Then
@@ -116,7 +116,7 @@ Public Class CExport
                 End With
                 .HorizontalAlignment = -4108   'horizontal
             End With
-            xlWorkSheet.range("A" & r & ":" & lastace & r).merge()
+            xlWorkSheet.range("A" & r & ":" & lastCol & r).merge()
         End If
 
         If Not String.IsNullOrEmpty(Title3) Then
@@ -129,7 +129,7 @@ Public Class CExport
                 End With
                 .HorizontalAlignment = -4108   'horizontal
             End With
-            xlWorkSheet.range("A" & r & ":" & lastace & r).merge()
+            xlWorkSheet.range("A" & r & ":" & lastCol & r).merge()
         End If
 
         ' Leaves one blank row between the titles and the column headers.
@@ -138,8 +138,8 @@ Public Class CExport
         cn = 65
         For Each c As DataGridViewColumn In Grid.Columns
             If c.Visible Then
-                ace = ColName(cn)
-                With xlWorkSheet.range(ace & r)
+                colLetters = ColName(cn)
+                With xlWorkSheet.range(colLetters & r)
                     .FormulaR1C1 = c.HeaderText
                     .Font.Name = Grid.ColumnHeadersDefaultCellStyle.Font.Name
                     .Font.Size = Grid.ColumnHeadersDefaultCellStyle.Font.Size
