@@ -222,7 +222,10 @@ Public Class fPartyBalances
         End If
     End Sub
 
-    Private Sub RefreshGrid2(ByVal iPart As Integer)
+    ''' <summary>
+    ''' The type, partner and group conditions that both layouts put on the balance query.
+    ''' </summary>
+    Private Function PartyFilter() As String
 
         Dim where As String = "p.TypeID=" & Me.TypeID
 
@@ -245,6 +248,12 @@ Public Class fPartyBalances
                 where = where & " and p.GroupID=" & cmbGroups.SelectedItem.ItemData
             End If
         End If
+        Return where
+    End Function
+
+    Private Sub RefreshGrid2(ByVal iPart As Integer)
+
+        Dim where As String = PartyFilter()
 
 
         Dim c1, c2, c3 As Integer
@@ -343,23 +352,7 @@ Public Class fPartyBalances
     ''' by a subtotal row.
     ''' </summary>
     Private Sub RefreshGrid4Col(ByVal iPart As Integer)
-        Dim where As String = "p.TypeID=" & Me.TypeID
-
-        If TypeID = eTypes.Party Then
-            If mMain.Cfg("ShowPatnres") = "" Then mMain.Cfg("ShowPatnres") = "0"
-
-            If mMain.Cfg("ShowPatnres") = 1 Then
-                where = "p.TypeID in (" & eTypes.Party & "," & eTypes.Partner & ")"
-            End If
-
-            If Me.cmbPartner.SelectedIndex < cmbPartner.Items.Count - 1 Then
-                where = where & " and p.PartnerID=" & Me.cmbPartner.SelectedItem.ItemData
-            End If
-        End If
-
-        If TypeID = eTypes.Party AndAlso Me.cmbGroups.SelectedIndex < cmbGroups.Items.Count - 1 Then
-            where = where & " and p.GroupID=" & cmbGroups.SelectedItem.itemdata
-        End If
+        Dim where As String = PartyFilter()
 
         If iPart = 2 Then
             where += " and a.CBal < 0"
