@@ -110,9 +110,10 @@ Public Class CCheckLimit
 
         Using dt As New DataTable
             FillTable(Conn, "Select Min(Runs),Max(Runs) from SessionTrans Where SessionID=" & iSessionID, dt)
-            ' With no wagers on the session, the chart keeps a single entry at 0 runs.
-            If Not IsDBNull(dt.Rows(0)(0)) Then
-                FirstRuns = dt.Rows(0)(0) : LastRuns = dt.Rows(0)(1)
+            ' With no wagers on the session, the chart keeps a single entry at 0 runs, unless the new
+            ' wager is on it: then the chart is built around the new wager's runs.
+            If Not IsDBNull(dt.Rows(0)(0)) OrElse (IsTestSession AndAlso iSessionID = Me.SessionID) Then
+                FirstRuns = eNullN(dt.Rows(0)(0)) : LastRuns = eNullN(dt.Rows(0)(1))
                 If IsTestSession Then
                     If NewRuns < FirstRuns Then FirstRuns = NewRuns
                     If NewRuns > LastRuns Then LastRuns = NewRuns

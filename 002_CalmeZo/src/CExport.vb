@@ -439,7 +439,7 @@ Public Class CExport
         w.WriteLine("<BR/>")
     End Sub
 
-    Private Shared Function HtmlText(ByVal value As Object) As String
+    Friend Shared Function HtmlText(ByVal value As Object) As String
         ' Concatenating with "" turns Nothing into an empty string before encoding.
         Return System.Net.WebUtility.HtmlEncode("" & value)
     End Function

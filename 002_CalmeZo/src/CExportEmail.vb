@@ -36,22 +36,22 @@ Public Class CExportEmail
 
         tmpTextFile.WriteLine("</STYLE>")
         tmpTextFile.WriteLine("</HEAD><BODY>")
-        If Not String.IsNullOrEmpty(Title) Then tmpTextFile.WriteLine("<P><B>" & Me.Title & "</B></P>")
-        If Not String.IsNullOrEmpty(Title2) Then tmpTextFile.WriteLine("<P><B>" & Me.Title2 & "</B></P>")
+        If Not String.IsNullOrEmpty(Title) Then tmpTextFile.WriteLine("<P><B>" & CExport.HtmlText(Me.Title) & "</B></P>")
+        If Not String.IsNullOrEmpty(Title2) Then tmpTextFile.WriteLine("<P><B>" & CExport.HtmlText(Me.Title2) & "</B></P>")
         tmpTextFile.WriteLine("<TABLE BORDER=""1"">")
         tmpTextFile.Write("<TR>")
         ' Headers and cells both follow column-index order with the same Visible test, so they
         ' stay aligned. Columns reordered on screen through DisplayIndex still come out in index
         ' order.
         For Each tmpCol As DataGridViewColumn In Grid.Columns
-            If tmpCol.Visible Then tmpTextFile.Write("<TH>" & tmpCol.HeaderText & "</TH>")
+            If tmpCol.Visible Then tmpTextFile.Write("<TH>" & CExport.HtmlText(tmpCol.HeaderText) & "</TH>")
         Next
         tmpTextFile.WriteLine("</TR>")
         For Each tmpRow As DataGridViewRow In Grid.Rows
             ' Only the row-level back colour is carried over. Cell-level styles are not.
             tmpTextFile.Write("<TR STYLE=""background-color: " & ColorTranslator.ToHtml(tmpRow.DefaultCellStyle.BackColor) & ";"">")
             For Each tmpCell As DataGridViewCell In tmpRow.Cells
-                If Grid.Columns(tmpCell.ColumnIndex).Visible Then tmpTextFile.Write("<TD>" & tmpCell.Value & "</TD>")
+                If Grid.Columns(tmpCell.ColumnIndex).Visible Then tmpTextFile.Write("<TD>" & CExport.HtmlText(tmpCell.Value) & "</TD>")
             Next
             tmpTextFile.WriteLine("</TR>")
         Next

@@ -287,10 +287,10 @@ Public Class CNumInput
         End Get
         Set(ByVal Value As String)
             If Value.Length > 0 Then
-                Dim dt As Date
-                ' Only text in dd/MM/yyyy form is kept. Anything else clears the box.
-                If Date.TryParseExact(Value, "dd/MM/yyyy", Nothing, System.Globalization.DateTimeStyles.AllowInnerWhite, dt) Then
-                    m_TxtBox.Text = dt.ToString("dd/MM/yyyy")
+                ' Only numeric text is kept, in m_Format as on leaving the box. Anything else
+                ' clears the box.
+                If IsNumeric(Value) Then
+                    m_TxtBox.Text = Val(Value).ToString(m_Format)
                 Else
                     m_TxtBox.Text = ""
                 End If

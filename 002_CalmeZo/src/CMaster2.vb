@@ -86,6 +86,8 @@ Public Class CMaster2
         Dim Adr As FbDataAdapter
         Dim Cmd As New FbCommand
         Dim Tbl As New DataTable
+        Dim Row As DataRow
+        Dim e As RowValueEventArgs
 
         If m_Mode = 1 Then
             If UseMaxID Then
@@ -105,41 +107,41 @@ Public Class CMaster2
             Return False
         End If
         ' The transaction starts before the read so that SaveValues handlers can use Trn for their
-        ' own work in the same transaction (AfterSave is raised after the commit).
+        ' own work in the same transaction (AfterSave is raised after the commit). Any failure
+        ' from here to the commit rolls it back.
         m_Trn = Conn.BeginTransaction
-        Cmd.Connection = Conn
-        Cmd.CommandText = "Select * from " & m_Table & " where " & m_IDField & "=" & m_CurID
-        Cmd.Transaction = m_Trn
-        Adr = New FbDataAdapter(Cmd)
-        Dim Cb As New FbCommandBuilder(Adr)
-        Adr.Fill(Tbl)
-        Dim Row As DataRow
-        If Tbl.Rows.Count = 0 Then
-            Row = Tbl.NewRow
+        Try
+            Cmd.Connection = Conn
+            Cmd.CommandText = "Select * from " & m_Table & " where " & m_IDField & "=" & m_CurID
+            Cmd.Transaction = m_Trn
+            Adr = New FbDataAdapter(Cmd)
+            Dim Cb As New FbCommandBuilder(Adr)
+            Adr.Fill(Tbl)
+            If Tbl.Rows.Count = 0 Then
+                Row = Tbl.NewRow
+                Row(m_IDField) = m_CurID
+                Tbl.Rows.Add(Row)
+            Else
+                Row = Tbl.Rows(0)
+            End If
+            Gather(m_Form, Row)
+            ' Set again after Gather so the key stays m_CurID whatever Gather wrote into the ID
+            ' column.
             Row(m_IDField) = m_CurID
-            Tbl.Rows.Add(Row)
-        Else
-            Row = Tbl.Rows(0)
-        End If
-        Gather(m_Form, Row)
-        ' Set again after Gather so the key stays m_CurID whatever Gather wrote into the ID
-        ' column.
-        Row(m_IDField) = m_CurID
 
-        ' Tables without a RevFlag column throw here and the error is ignored. Tables that have
-        ' one get "Y" on every save.
-        Try
-            Row("RevFlag") = "Y"
-        Catch ex As Exception
+            ' Tables without a RevFlag column throw here and the error is ignored. Tables that have
+            ' one get "Y" on every save.
+            Try
+                Row("RevFlag") = "Y"
+            Catch ex As Exception
 
-        End Try
+            End Try
 
-        Dim e As New RowValueEventArgs(Row)
-        ' Raised after Gather and before Update, so handlers can set columns the form does not
-        ' hold.
-        RaiseEvent SaveValues(e)
+            e = New RowValueEventArgs(Row)
+            ' Raised after Gather and before Update, so handlers can set columns the form does not
+            ' hold.
+            RaiseEvent SaveValues(e)
 
-        Try
             Adr.Update(Tbl)
             m_Trn.Commit()
         Catch ex As Exception
@@ -265,7 +267,7 @@ Public Class CMaster2
         m_RScroll.Maximum = 1
         m_RScroll.LargeChange = 1
         m_RLabel.Text = "0/0"
-        If Conn Is Nothing Then Conn = Conn
+        If Conn Is Nothing Then Conn = mMain.Conn
         ClearData()
         RefreshRTable()
         Disable()
@@ -437,6 +439,8 @@ lblMod:
         Dim Rw As DataRow
         ' Relies on the ID primary key set in RefreshRTable.
         Rw = m_RTable.Rows.Find(ID)
+        ' An ID that is not in the loaded list leaves the current record.
+        If Rw Is Nothing Then Exit Sub
         Dim Ind As Integer
         Ind = m_RTable.Rows.IndexOf(Rw)
         m_RScroll.Value = Ind + 1
@@ -463,8 +467,8 @@ lblMod:
             m_Trn = Conn.BeginTransaction
             ' Raised inside the open transaction and before the delete, so handlers can remove
             ' dependent rows through Trn.
-            RaiseEvent DeleteRecord()
             Try
+                RaiseEvent DeleteRecord()
                 DeleteRecords(m_Table, m_IDField & "=" & m_CurID, m_Trn)
                 m_Trn.Commit()
             Catch ex As Exception

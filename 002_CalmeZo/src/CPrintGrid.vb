@@ -189,7 +189,7 @@ Public Class CPrintGrid
         PrintFooter()
         ' m_PageNo only advances when another page follows, so EndPrint receives the last page
         ' number.
-        If m_Row < m_Grid.Rows.Count - 1 Then
+        If m_Row < m_Grid.Rows.Count Then
             e.HasMorePages = True
             m_PageNo += 1
         Else
@@ -262,6 +262,8 @@ Public Class CPrintGrid
 
     Private Sub GetHeaderObjs()
         m_HeaderBand.Objects.Clear()
+        ' Each call starts from the band's first height, which CheckHeaderVars then grows.
+        m_HeaderBand.Height = 50
 
         m_RWidth = m_PDoc.DefaultPageSettings.Bounds.Width - m_LeftMargin - m_RightMargin
         If Landscape Then
@@ -414,7 +416,9 @@ Public Class CPrintGrid
 
                         m_G.FillRectangle(SB, tRec)
 
-                        If m_Grid.Rows(m_Row).Cells(i).Style.Font.Bold Then
+                        If m_Grid.Rows(m_Row).Cells(i).Style.Font Is Nothing Then
+                            ' A style that sets only colours keeps the row's font.
+                        ElseIf m_Grid.Rows(m_Row).Cells(i).Style.Font.Bold Then
                             tFont = m_BoldFont
                         Else
                             tFont = m_NormalFont

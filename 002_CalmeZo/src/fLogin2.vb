@@ -33,7 +33,8 @@ Public Class fLogin2
             m_CPP = "CONFIG-PASSWORD"
         End If
         If DelMode Then
-            m_CPP = "EPP-PASSWORD"
+            m_CPP = Cfg("EPP")
+            If m_CPP = "" Then m_CPP = "EPP-PASSWORD"
         End If
         If m_CPP Is Nothing Then m_CPP = ""
         If ChangePwdMode Then

@@ -130,12 +130,12 @@ Public Class fSelectMatch
                 If ChkShowAll.Checked = False Then strWhere = "WHERE (A.DECLARED='N' OR A.DECLARED IS NULL)"
             End If
 
-            FillTable(Conn, "Select a.*,g.GroupName from CupMain a Inner Join GroupMaster g on a.GroupID=g.GroupID " & strWhere & " order by a.CupDate,a.CupID", DT, Nothing)
+            FillTable(Conn, "Select a.*,g.GroupName,(Select First 1 t.TeamName from CupDeclare d Inner Join TeamMaster t on d.TeamID=t.TeamID where d.CupID=a.CupID and d.TeamResult='W') as Winner from CupMain a Inner Join GroupMaster g on a.GroupID=g.GroupID " & strWhere & " order by a.CupDate,a.CupID", DT, Nothing)
             Grid.Rows.Clear()
             For i = 0 To DT.Rows.Count - 1
                 Grid.Rows.Add()
                 For j = 0 To Grid.ColumnCount - 1
-                    Grid.Rows(i).Tag = DT.Rows(i)("CupID") : Grid.Rows(i).Cells(0).Value = Format(DT.Rows(i)("CupDate"), "dd/MM/yyyy") : Grid.Rows(i).Cells(1).Value = DT.Rows(i)("CupName") : Grid.Rows(i).Cells(2).Value = DT.Rows(i)("GroupName") : Grid.Rows(i).Cells(3).Value = DT.Rows(i)("GroupName")
+                    Grid.Rows(i).Tag = DT.Rows(i)("CupID") : Grid.Rows(i).Cells(0).Value = Format(DT.Rows(i)("CupDate"), "dd/MM/yyyy") : Grid.Rows(i).Cells(1).Value = DT.Rows(i)("CupName") : Grid.Rows(i).Cells(2).Value = DT.Rows(i)("Winner") : Grid.Rows(i).Cells(3).Value = DT.Rows(i)("GroupName")
                 Next
             Next
             If Grid.Rows.Count > 0 Then Grid.CurrentCell = Grid.Rows(Grid.Rows.Count - 1).Cells(0)

@@ -91,6 +91,13 @@ Public Class CupBetsTests
         Assert.Equal(New Date(2024, 1, 12), CDate(TestDb.Scalar("SELECT DECLAREDATE FROM CUPMAIN WHERE CUPID=" & CupID)))
         Assert.Equal(3, CInt(TestDb.Scalar("SELECT COUNT(*) FROM CUPDECLARE WHERE CUPID=" & CupID)))
         Assert.Equal(Teams(0), CInt(TestDb.Scalar("SELECT TEAMID FROM CUPDECLARE WHERE TEAMRESULT='W' AND CUPID=" & CupID)))
+        ' The cup picker names the winner, and the group as the cup's type.
+        Using Picker As New fSelectMatch With {.CupMode = True, .DeclaredOnly = True}
+            Picker.Show()
+            Dim R As DataGridViewRow = Picker.Grid.Rows.Cast(Of DataGridViewRow).Single(Function(x) x.Tag = CupID)
+            Assert.Equal("A" & Teams(0), R.Cells(2).Value)
+            Assert.Equal("DEFAULT", R.Cells(3).Value)
+        End Using
 
         ' The party ledgers carry the nets with the sign flipped; the partners take the book back.
         Dim Vch As String = "SELECT SUM(D.AMT) FROM ACTRANSDETAIL D INNER JOIN ACTRANSMASTER M ON D.TRANSID=M.TRANSID WHERE M.TRANSSRC=5 AND M.CUPID=" & CupID

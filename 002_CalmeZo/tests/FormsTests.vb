@@ -15,16 +15,24 @@ Public Class FormsTests
         NewParty(A)
         Dim F As New fParty With {.TypeID = eTypes.Party, .MdiParent = MasterTests.Main()}
         F.Show()
-        Using Answering(Sub(d)
-                            Dim S As fSearch = TryCast(d, fSearch)
-                            If S Is Nothing Then Exit Sub
-                            S.txtFind.Text = B
-                            S.uba1("Select").PerformClick()
-                        End Sub)
+        Dim Pick As Func(Of String, IDisposable) = Function(N) Answering(Sub(d)
+                                                                          Dim S As fSearch = TryCast(d, fSearch)
+                                                                          If S Is Nothing Then Exit Sub
+                                                                          S.txtFind.Text = N
+                                                                          S.uba1("Select").PerformClick()
+                                                                      End Sub)
+        Using Pick(B)
             F.uba1("Find").PerformClick()
         End Using
         Assert.Equal(B, F.txtParty.Text)
         Using Answering(Sub(d) If TypeOf d Is fSearch Then CType(d, fSearch).uba1("Close").PerformClick())
+            F.uba1("Find").PerformClick()
+        End Using
+        Assert.Equal(B, F.txtParty.Text)
+        ' A party saved elsewhere since the list was loaded is not in it, so the record stays.
+        Dim C As String = "FIND C" & NewID()
+        NewParty(C)
+        Using Pick(C)
             F.uba1("Find").PerformClick()
         End Using
         Assert.Equal(B, F.txtParty.Text)

@@ -13,8 +13,14 @@ Public Class MasterTests
         F.uba1("New").PerformClick()
         F.txtParty.Text = Name
         FindComboItemData(F.cmbGroup, 101)
-        F.txtLimit.Text = "5000"
         F.txtMComm.Text = "1.5"
+        ' A limit too large for its column is refused with a message, and the save can be made
+        ' again once it is right.
+        F.txtLimit.Text = StrDup(30, "9"c)
+        Using Answering(Sub(d) d.DialogResult = DialogResult.OK)
+            F.uba1("Save").PerformClick()
+        End Using
+        F.txtLimit.Text = "5000"
         F.uba1("Save").PerformClick()
         Dim ID As Integer = TestDb.Scalar("SELECT PARTYID FROM PARTYMASTER WHERE TYPEID=1 AND STATUS='R' AND GROUPID=101 AND PARTY='" & Name & "'")
         Using P As New CParty(ID)
@@ -81,6 +87,48 @@ Public Class MasterTests
         Using Party As New CParty(P)
             Assert.Equal(1000D, Party.Balance)
         End Using
+
+        ' A delete asks for the EPP password of the settings; a refused one closes the dialog.
+        Dim Tried As Boolean = False
+        Using Answering(Sub(d)
+                            If Not TypeOf d Is fLogin2 Then
+                                d.DialogResult = DialogResult.Yes
+                            ElseIf Tried Then
+                                If Not Application.OpenForms.Cast(Of Form).Any(Function(o) o.GetType.Name = "MessageBoxForm") Then d.Close()
+                            Else
+                                Tried = True
+                                CType(d, fLogin2).txtPwd.Text = mMain.Cfg("EPP")
+                                d.BeginInvoke(New Action(AddressOf CType(d, fLogin2).uba1("Login").PerformClick))
+                            End If
+                        End Sub)
+            F.uba1("Delete").PerformClick()
+        End Using
+        Assert.Equal(0, TestDb.Scalar("SELECT COUNT(*) FROM ACTRANSDETAIL WHERE PARTYID=" & P))
+    End Sub
+
+    <Fact>
+    Public Sub DeletingADeclaredCupIsRefusedAndRolledBack()
+        TestDb.Start()
+        Dim C As Integer = NewID(), T As Integer = NewID()
+        Exec("INSERT INTO TEAMMASTER (TEAMID,TEAMNAME,GROUPID) VALUES (@p0,@p1,102)", T, "WINNER " & T)
+        Exec("INSERT INTO CUPMAIN (CUPID,CUPNAME,CUPDATE,GROUPID,DECLARED) VALUES (@p0,@p1,'2024-01-10',102,'Y')", C, "DECLARED " & C)
+        Exec("INSERT INTO CUPDECLARE (CUPID,TEAMID,TEAMRESULT,DDATE) VALUES (@p0,@p1,'W','2024-01-12')", C, T)
+        Dim F As New fCup With {.MdiParent = Main()}
+        F.Show()
+        F.RGrid.CurrentCell = F.RGrid.Rows.Cast(Of DataGridViewRow).First(Function(R) R.Cells(0).Value = "DECLARED " & C).Cells(0)
+        ' The second delete begins its own transaction, so the first one must be rolled back.
+        Dim Seen As New List(Of String)
+        For I As Integer = 1 To 2
+            Using Answering(Sub(d)
+                                Seen.Add(d.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(d))
+                                d.DialogResult = DialogResult.Yes
+                            End Sub)
+                F.uba1("Delete").PerformClick()
+            End Using
+        Next
+        F.Close()
+        Assert.Equal(2, Seen.Where(Function(S) S.StartsWith("Transactions related to this Record found")).Count)
+        Assert.Equal(1, TestDb.Scalar("SELECT COUNT(*) FROM CUPMAIN WHERE CUPID=" & C))
     End Sub
 
     <Fact>

@@ -68,6 +68,50 @@ Public Class OutsideTests
     End Sub
 
     <Fact>
+    Public Sub PreviewOfAGridKeepsItsLastRow()
+        Dim g As New DataGridView With {.ColumnCount = 1, .AllowUserToAddRows = False}
+        g.Rows.Add(3)
+        ' The second row ends its page, so the third is alone on page 2; its cell has a colour and
+        ' no font of its own.
+        g.Rows(1).Cells(0).Tag = "|NP"
+        g.Rows(2).Cells(0).Style.BackColor = Drawing.Color.Pink
+        Dim Pages As New List(Of Integer)
+        Using p As New CPrintGrid
+            AddHandler p.EndPrint, Sub(n) Pages.Add(n)
+            Answered(Sub() p.PrintGrid(g, True))
+        End Using
+        Assert.NotEmpty(Pages)
+        Assert.All(Pages, Sub(n) Assert.Equal(2, n))
+    End Sub
+
+    <Fact>
+    Public Sub EMailOfAReportSendsItsCellsAsText()
+        TestDb.Start()
+        Dim Subject As String = "Cup " & Guid.NewGuid().ToString()
+        Dim g As New DataGridView With {.ColumnCount = 1, .AllowUserToAddRows = False}
+        g.Rows.Add("A & B <C>")
+        Dim ex As New CExportEmail With {.Title = "CUP R&D", .Subject = Subject, .Grid = g}
+        Using Answering(Sub(d)
+                            If TypeOf d Is fInputEMail Then
+                                CType(d, fInputEMail).txtEMail.Text = "book@example.com"
+                                CType(d, fInputEMail).uba1("Ok").PerformClick()
+                            Else
+                                d.DialogResult = DialogResult.OK
+                            End If
+                        End Sub)
+            ex.EMail()
+        End Using
+        Dim folder As String = Configuration.ConfigurationManager.AppSettings("MailPickupFolder")
+        Dim eml As String = Directory.GetFiles(folder, "*.eml").Select(Function(x) IO.File.ReadAllText(x)).Single(Function(x) x.Contains(Subject))
+        ' The HTML is the attachment's base64 block, after its headers.
+        Dim Part As String = eml.Substring(eml.IndexOf("content-disposition: attachment", StringComparison.OrdinalIgnoreCase))
+        Part = Part.Substring(Part.IndexOf(vbCrLf & vbCrLf) + 4)
+        Dim Html As String = Encoding.UTF8.GetString(Convert.FromBase64String(Part.Substring(0, Part.IndexOf(vbCrLf & vbCrLf)).Replace(vbCrLf, "")))
+        Assert.Contains("<P><B>CUP R&amp;D</B></P>", Html)
+        Assert.Contains("<TD>A &amp; B &lt;C&gt;</TD>", Html)
+    End Sub
+
+    <Fact>
     Public Sub BackupGivesItsEncryptedFile()
         TestDb.Start()
         ' With one party or none CBackup backs nothing up, so the test adds a second one.

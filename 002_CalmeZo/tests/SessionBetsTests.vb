@@ -108,6 +108,11 @@ Public Class SessionBetsTests
         Assert.Contains("Party Limit is Over", Msg)
         Assert.Contains("Loss in Match is 0", Msg)
         Assert.Contains(" runs is 5000", Msg)
+        ' N 5000 at 50 runs loses 5000 at 50 and above; it too is the session's first bet.
+        Msg = ""
+        Answer(DialogResult.No, Sub(s) Msg = s)
+        Assert.False(Bet(f, P(1), "50", "1.00", "5000", "N"))
+        Assert.Contains("Loss at 50 runs is 5000", Msg)
         Assert.Equal(0, CInt(TestDb.Scalar("SELECT COUNT(*) FROM SESSIONTRANS WHERE SESSIONID=" & f.CurrentSessionID)))
     End Sub
 
