@@ -23,7 +23,7 @@ Public Class fLogin2
             If m_EPP = "" Then
                 AllowEPP = False
             End If
-        ElseIf EPPMode Then
+        ElseIf EPPMode OrElse DelMode Then
             m_CPP = Cfg("EPP")
             If m_CPP = "" Then
                 m_CPP = "EPP-PASSWORD"
@@ -31,10 +31,6 @@ Public Class fLogin2
         End If
         If ConfigMode Then
             m_CPP = "CONFIG-PASSWORD"
-        End If
-        If DelMode Then
-            m_CPP = Cfg("EPP")
-            If m_CPP = "" Then m_CPP = "EPP-PASSWORD"
         End If
         If m_CPP Is Nothing Then m_CPP = ""
         If ChangePwdMode Then
